@@ -1,4 +1,4 @@
-Imports QuranAlone.PaintModule
+﻿Imports QuranAlone.PaintModule
 
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Text
@@ -95,7 +95,6 @@ Partial Public Class Learn
         SetLanguage()
     End Sub
 
-    Private Property LastLetterSelected As Integer
     Public Sub SetLanguage()
 
         ' Every lookup below uses this one value, so all texts change language together.

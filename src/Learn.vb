@@ -1,4 +1,4 @@
-Imports System.Drawing.Drawing2D
+﻿Imports System.Drawing.Drawing2D
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Learn
     Inherits System.Windows.Forms.Form
@@ -60,11 +60,5 @@ Partial Public Class Learn
     Friend WithEvents Label82 As Label
     Friend WithEvents Label81 As Label
     Friend WithEvents PanelALPHABET As Panel
-
-    ''' <summary>
-    ''' Jagged array: each row is its own String array, so rows may differ in length, and a row
-    ''' never assigned is Nothing and throws when indexed.
-    ''' </summary>
-    Dim alphabet()() As String
 
 End Class

@@ -197,7 +197,7 @@ Public Class Recital
         RecitalRTB1.Text = ""
 
         Select Case translation
-            Case KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned, KoranProcessor.Text.Translations.Uthmani_Script
+            Case KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned, KoranProcessor.Text.Translations.Mushaf_Arabic_Signed
                 RecitalRTB1.RightToLeft = RightToLeft.Yes
                 If center Then
                     RecitalRTB1.AppendText(vbCrLf)
@@ -296,7 +296,7 @@ Public Class Recital
         ' keep a single line.
         If linenumber = 1 Then
             Select Case translation
-                Case KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned, KoranProcessor.Text.Translations.Uthmani_Script
+                Case KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned, KoranProcessor.Text.Translations.Mushaf_Arabic_Signed
                 Case Else
                     Generate(translation, index, zooming, True)
                     Return
@@ -755,7 +755,7 @@ Public Class Recital
         Dim spaces As Integer = lengt - rtbText.Replace(" ", "").Length
         Dim _SleepLength As Integer
         Select Case _translation
-            Case KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned, KoranProcessor.Text.Translations.Uthmani_Script
+            Case KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned, KoranProcessor.Text.Translations.Mushaf_Arabic_Signed
                 ' Delay is 154 ms per character plus 16 per space for the Arabic scripts, and 64
                 ' plus 8 for other texts. For example, 100 characters with 15 spaces in a
                 ' translation give 6520 ms.

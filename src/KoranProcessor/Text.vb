@@ -306,14 +306,14 @@ Public Class Text
 
         QuranStructure1.Data = New Dictionary(Of Integer, String)
 
-        Dim lines = Text.QStructure.Split(vbCrLf)
+        Dim lines = Text.QStructure.Split({vbCrLf, vbLf}, StringSplitOptions.None)
 
         For c = 1 To 114
 
             ' A line such as "$txt['002'] = '286/087/Madina';" yields "286/087/Madina": verse
             ' count, revelation order and place. First throws if a chapter has no line.
             Dim qstr = (From s In lines Where s.Contains($"$txt['{c.ToString("D3")}']")).First.
-                Split("=").ElementAt(1).Replace(";", "").Replace("'", "").Trim()
+                Split("="c).ElementAt(1).Replace(";", "").Replace("'", "").Trim()
 
             QuranStructure1.Data.Add(c, qstr)
 
