@@ -236,7 +236,7 @@ Public Class Form1
         NextVerse.Left = Me.ClientSize.Width - 30 - (NextChapter.Width + NextVerse.Width)
     End Sub
 
-    Private Sub RTB_Progress(sender As Object, value As Integer)
+    Private Sub RTB_Progress(sender As Object, value As Integer) Handles Quran1.LoadProgressChanged
         Dim s As String = ""
         If value = 0 Then
             s = (Kuran.NameOfChapter(BookIndex.Chapter, Language)) & " - " & APP_TITLE
@@ -382,7 +382,7 @@ Public Class Form1
         Quran1.Scroll(BookIndex.Verse)
     End Sub
 
-    Private Sub Player1_AutoPlaying(sender As Object, e As EventArgs)
+    Private Sub Player1_AutoPlaying(sender As Object, e As EventArgs) Handles Player1.MediaEnded
         NextVerse_Click(Nothing, Nothing)
     End Sub
 
@@ -441,7 +441,7 @@ Public Class Form1
         ComboBox_Chapters.DisplayText = Kuran.NameOfChapter(BookIndex.Chapter, Language)
     End Sub
 
-    Private Sub SearchSimple1_SearchValueChanged(index As ChapterVerse)
+    Private Sub SearchSimple1_SearchValueChanged(index As ChapterVerse) Handles SearchSimple1.SearchValueChanged
 
         If BookIndex.Chapter <> index.Chapter Then
 

@@ -151,16 +151,16 @@ Public Class MCIAudioPlayer
         ' Volume is taken as 0–100 and scaled by 10 for MCI. For example, 50 sends "setaudio mp3
         ' volume to 500". The result is -1 on failure.
         If mciSendString("setaudio mp3 volume to " & (value * 10).ToString(),
-               Nothing, 0, hwnd) = MCI_SUCCESS Then _
+               "", 0, hwnd) = MCI_SUCCESS Then _
       Return value Else Return -1
     End Function
 
     '----- Private Methods -----
 
     Private Function MakeReady() As Boolean
-        ' The path is quoted so that spaces in it survive command parsing. Volume is reapplied
-        ' because a newly opened device does not keep the earlier level.
-        If mciSendString("open """ & Url & """ type mpegvideo alias mp3", Nothing, 0, hwnd) = MCI_SUCCESS Then
+        ' Url holds the path already quoted (Player stores it so), so spaces in it survive command
+        ' parsing. Volume is reapplied because a newly opened device does not keep the earlier level.
+        If mciSendString("open " & Url & " type mpegvideo alias mp3", "", 0, hwnd) = MCI_SUCCESS Then
             Ready = True
             Set_MCI_Volume(Volume)
         Else
@@ -178,10 +178,10 @@ Public Class MCIAudioPlayer
         If Ready Then
             ' The device is closed and reopened on every play, so playback always restarts from
             ' the beginning. "notify" asks MCI to post MM_MCINOTIFY to hwnd when playback ends.
-            mciSendString("stop mp3", Nothing, 0, hwnd)
-            mciSendString("close mp3", Nothing, 0, hwnd)
+            mciSendString("stop mp3", "", 0, hwnd)
+            mciSendString("close mp3", "", 0, hwnd)
             MakeReady()
-            If mciSendString("play mp3 notify", Nothing, 0, hwnd) = MCI_SUCCESS Then
+            If mciSendString("play mp3 notify", "", 0, hwnd) = MCI_SUCCESS Then
                 PlayState = PlayStates.Playing
                 Return True
             End If
@@ -193,7 +193,7 @@ Public Class MCIAudioPlayer
         If PlayState = PlayStates.Playing Then
             If Ready Then
                 If PlayState = PlayStates.Playing Then
-                    If mciSendString("pause mp3", Nothing, 0, hwnd) = MCI_SUCCESS Then
+                    If mciSendString("pause mp3", "", 0, hwnd) = MCI_SUCCESS Then
                         PlayState = PlayStates.Paused
                         Return True
                     End If
@@ -204,7 +204,7 @@ Public Class MCIAudioPlayer
     End Function
     Public Function Do_Resume() As Boolean
         If (PlayState = PlayStates.Paused) Then
-            If mciSendString("resume mp3", Nothing, 0, hwnd) = MCI_SUCCESS Then
+            If mciSendString("resume mp3", "", 0, hwnd) = MCI_SUCCESS Then
                 PlayState = PlayStates.Playing
                 Return True
             End If
@@ -213,7 +213,7 @@ Public Class MCIAudioPlayer
     End Function
 
     Public Function Do_Stop() As Boolean
-        If mciSendString("stop mp3", Nothing, 0, hwnd) = MCI_SUCCESS Then
+        If mciSendString("stop mp3", "", 0, hwnd) = MCI_SUCCESS Then
             PlayState = PlayStates.Stopped
             Return True
         Else
@@ -227,8 +227,8 @@ Public Class MCIAudioPlayer
         ' True. If closing the alias fails, "close all" closes every MCI device opened by this
         ' process.
         _PlayState = PlayStates.Closed
-        If mciSendString("close mp3", Nothing, 0, hwnd) <> MCI_SUCCESS Then
-            mciSendString("close all", Nothing, 0, hwnd)
+        If mciSendString("close mp3", "", 0, hwnd) <> MCI_SUCCESS Then
+            mciSendString("close all", "", 0, hwnd)
         End If
         If (throw_statechanged) Then
             PlayState = PlayStates.Closed

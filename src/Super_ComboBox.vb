@@ -211,7 +211,6 @@ Public Class Super_ComboBox
         'Set ItemsForeColor
         e.Graphics.DrawString(text, ItemsFont, _ItemsForeColor.Brush, New Point(e.Bounds.X, e.Bounds.Y))
         e.DrawFocusRectangle()
-        e.Graphics.Dispose()
     End Sub
 
 #End Region

@@ -21,6 +21,13 @@ Namespace VBTrackBar
         Private isDragging As Boolean
         Private Area As Rectangle
 
+        Public Sub New()
+            Needle1 = New Needle
+            Observer = New Timer
+            Controls.Add(Needle1)
+            AddHandler Disposed, AddressOf OnDispose
+        End Sub
+
         Public Property Value As Integer
             Get
                 Return _Value
