@@ -200,6 +200,8 @@ Public Class Quran
         ' StrDup uses only the first character of its string argument, so this appends a lone
         ' carriage return, not a full vbNewLine.
         If Merge.Checked = False Then RTb_QURAN.AppendText(StrDup(1, vbNewLine))
+        ' Me_Load empties the box and starts appending the chapter.
+        Me_Load(Me, EventArgs.Empty)
     End Sub
 
     Private Sub AppendVerse(index As ChapterVerse, translation As KoranProcessor.Text.Translations)

@@ -1,0 +1,73 @@
+Imports System.Reflection
+Imports System.Threading
+
+' Runs test code on one thread that owns the program's main window, made as the program makes it.
+Public Module Ui
+    Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
+    Private _Main As Form1
+
+    Public ReadOnly Property Main As Form1
+        Get
+            If _Main Is Nothing Then
+                Dim thread As New Thread(AddressOf Loop_) With {.IsBackground = True}
+                thread.SetApartmentState(ApartmentState.STA)
+                thread.Start()
+                Run(Sub()
+                        IO.Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+                        _Main = New Form1
+                        _Main.Show()
+                        WaitFor(Function() Private_(Of Boolean)(_Main, "executed"))
+                    End Sub)
+            End If
+            Return _Main
+        End Get
+    End Property
+
+    Private Sub Loop_()
+        Do
+            Dim action As Action = Nothing
+            If Work.TryTake(action, 10) Then action() Else Application.DoEvents()
+        Loop
+    End Sub
+
+    ' Runs the action on the window's thread and waits for it; its exception is rethrown here.
+    Public Sub Run(action As Action)
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim
+            Work.Add(Sub()
+                         Try
+                             action()
+                         Catch ex As Exception
+                             failure = ex
+                         End Try
+                         done.Set()
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ' Handles the window's messages until the condition holds; fails after 20 seconds.
+    Public Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20)
+        Dim limit = DateTime.Now.AddSeconds(seconds)
+        Do Until condition()
+            If DateTime.Now > limit Then Throw New TimeoutException("Condition not met in time.")
+            Application.DoEvents()
+            Thread.Sleep(5)
+        Loop
+    End Sub
+
+    ' Reads a private field or property that the program keeps to itself.
+    Public Function Private_(Of T)(owner As Object, name As String) As T
+        Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim type = owner.GetType()
+        Dim p = type.GetProperty(name, flags)
+        If p IsNot Nothing Then Return CType(p.GetValue(owner), T)
+        Return CType(type.GetField(name, flags).GetValue(owner), T)
+    End Function
+
+    ' Calls a private method of the program, as its own event would.
+    Public Function Call_(owner As Object, name As String, ParamArray args As Object()) As Object
+        Return owner.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(owner, args)
+    End Function
+End Module
