@@ -1,3 +1,4 @@
+Imports System.Text.RegularExpressions
 Imports QuranAlone.KoranProcessor
 
 ' The chapter table, the start and the views Form1 joins.
@@ -22,6 +23,56 @@ Public Class ViewTests
                    Assert.True(main.Controls.Contains(index))
                    Assert.Equal(114, index.Controls.OfType(Of CustomButton)().Count())
                    Assert.Equal("Al-Fatihah - " & Form1.APP_TITLE, main.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IndexDescribesAChapterAndOpensItInTheQuranView()
+        Dim main = Ui.Main
+        Ui.Run(Sub()
+                   Dim index = Private_(Of Index)(main, "Index1")
+                   Dim button = index.Controls.OfType(Of CustomButton)().First(Function(b) b.Name = "2")
+                   Call_(index, "chapButtons_MouseHover", button, EventArgs.Empty)
+                   Assert.Contains("286", Private_(Of Label)(index, "Description").Text)
+
+                   Call_(index, "chapButtons_MouseDoubleClick", button, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+                   Assert.True(main.Controls.Contains(main.QuranHost))
+                   Dim box = main.Quran1.RTb_QURAN
+                   WaitFor(Function() Not Private_(Of Boolean)(main.Quran1, "isUpdating"), 120)
+                   Assert.Equal(286, Regex.Matches(box.Text, "Sample 2:\d+").Count)
+                   Assert.Equal("2:1", main.Label_ChapterVerse.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LanguageChoiceRelabelsTheViewsAndIsSaved()
+        Dim main = Ui.Main
+        Ui.Run(Sub()
+                   Try
+                       main.ToolStrip_Options.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "de").PerformClick()
+                       Assert.Equal("Sure >", main.NextChapter.Text)
+                       Assert.Equal("Koran", main.ToolStrip_Quran.Text)
+                       Assert.Equal("Zusammenfügen", main.Quran1.Merge.Text)
+                       Assert.Contains("$decl['default'] = [de];", IO.File.ReadAllText("data/languages.txt"))
+                   Finally
+                       main.ToolStrip_Options.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "en").PerformClick()
+                   End Try
+                   Assert.Equal("Chapter >", main.NextChapter.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LearnWindowShowsTheFirstLettersForms()
+        Dim main = Ui.Main
+        Ui.Run(Sub()
+                   main.ToolStripButton_Learn.PerformClick()
+                   Dim learn = Application.OpenForms.Cast(Of Form)().OfType(Of Learn)().Single()
+                   WaitFor(Function() learn.Label_Letter.Text = "ا")
+                   Assert.Equal("ا", learn.Label1_Begin.Text)
+                   Assert.Equal("ـا", learn.Label1_Final.Text)
+                   Assert.Equal("A, AA", learn.Label_Prononciation.Text)
+                   Assert.Equal("Learn the Arabic alphabet", learn.Text)
+                   learn.Close()
                End Sub)
     End Sub
 End Class
