@@ -697,7 +697,7 @@ Public Class Form1
     Private Async Function IsUpdateAvailable() As Task(Of Boolean)
         Try
             Dim buff As String
-            Dim url As String = "https://app-info.example/quranapp.txt"
+            Dim url As String = My.Settings.AppInfoUrl
             ' If the server has not answered after 60 seconds, HttpClient throws
             ' TaskCanceledException, which ends in Return False.
             Dim timeoutSeconds As Integer = 60
@@ -730,7 +730,7 @@ Public Class Form1
 
         Try
             Dim buff As String
-            Dim url As String = "https://app-info.example/quranapp.txt"
+            Dim url As String = My.Settings.AppInfoUrl
             Using httpClient As New HttpClient()
                 ' Call the asynchronous method and wait for the result
                 buff = Await httpClient.GetStringAsync(url)
@@ -752,7 +752,7 @@ Public Class Form1
 
         Try
             Dim buff As String
-            Dim url As String = "https://app-info.example/quranapp.txt"
+            Dim url As String = My.Settings.AppInfoUrl
             Using httpClient As New HttpClient()
                 ' Call the asynchronous method and wait for the result
                 buff = Await httpClient.GetStringAsync(url)

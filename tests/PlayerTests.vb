@@ -56,3 +56,59 @@ Public Class PlayerTests
                End Sub)
     End Sub
 End Class
+
+' The two servers: the app-info file (update check, contact) and the audio archive.
+Public Class ServerTests
+
+    <Fact>
+    Public Sub UpdateButtonAppearsForTheNewerServedVersion()
+        Dim main = Ui.Main
+        Ui.Run(Sub() WaitFor(Function() main.ToolStripButton_Update.Visible))
+    End Sub
+
+    <Theory>
+    <InlineData("1.8.25", True)>
+    <InlineData("1.1.26", True)>
+    <InlineData("7.7.25", True)>
+    <InlineData("6.7.25", False)>
+    <InlineData("5.7.25", False)>
+    <InlineData("30.6.25", False)>
+    <InlineData("31.12.24", False)>
+    Public Sub VersionIsNewerByYearThenMonthThenDay(remote As String, newer As Boolean)
+        Assert.Equal(newer, Ui.Main.IsNewerVersion(Form1.APP_VERSION_COMBINED, remote))
+    End Sub
+
+    <Fact>
+    Public Sub ContactShowsTheServedAddresses()
+        Dim main = Ui.Main
+        Ui.Run(Sub()
+                   Dim message = ShowMessageOf(Sub() main.ToolStrip_Contact.PerformClick())
+                   Assert.Equal("E-mail: contact@quran-reader.example" & vbCrLf & vbCrLf & "Website: https://quran-reader.example", message)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PlayDownloadsTheVerseAndAReciterChangeRestartsItInTheNewFolder()
+        Dim main = Ui.Main
+        Dim first = PlayerTests.Cached("Ghamadi_40kbps", "001001.mp3")
+        Dim second = PlayerTests.Cached("Alafasy_64kbps", "001001.mp3")
+        For Each file In {first, second}
+            If IO.File.Exists(file) Then IO.File.Delete(file)
+        Next
+        Ui.Run(Sub()
+                   PlayerTests.GoTo_(main, "1:1")
+                   Dim player = main.Player1
+                   Dim mci = player.MPlayer
+                   Call_(player, "PlayOrPause_Click", Nothing, Nothing)
+                   WaitFor(Function() mci.Status = MCIAudioPlayer.PlayStates.Playing)
+                   Assert.EndsWith("Ghamadi_40kbps\001001.mp3""", mci.Url)
+                   Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../stubs/server/data/Ghamadi_40kbps/001001.mp3")), IO.File.ReadAllBytes(first))
+
+                   player.CB_Recitors.SelectedIndex = KoranProcessor.Audio.Reciter.Afasy - 1
+                   WaitFor(Function() mci.Url.EndsWith("Alafasy_64kbps\001001.mp3""") AndAlso mci.Status = MCIAudioPlayer.PlayStates.Playing)
+                   Assert.True(IO.File.Exists(second))
+                   Call_(player, "Stop_Click", Nothing, Nothing)
+                   player.CB_Recitors.SelectedIndex = 0
+               End Sub)
+    End Sub
+End Class

@@ -12,6 +12,7 @@ Public Module Ui
                 Dim thread As New Thread(AddressOf Loop_) With {.IsBackground = True}
                 thread.SetApartmentState(ApartmentState.STA)
                 thread.Start()
+                StartServer()
                 Run(Sub()
                         IO.Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
                         _Main = New Form1
@@ -22,6 +23,27 @@ Public Module Ui
             Return _Main
         End Get
     End Property
+
+    ' Serves stubs/server, the stand-in for the app-info file and the audio archive, with Python's
+    ' http.server on this machine, and points the program's settings at it.
+    Public Const Server As String = "http://127.0.0.1:8765/"
+
+    Private Sub StartServer()
+        Dim folder = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../stubs/server"))
+        Dim python = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("python3", $"-m http.server 8765 --bind 127.0.0.1 --directory ""{folder}""") With {.UseShellExecute = False})
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() python.Kill()
+        WaitFor(Function()
+                    Try
+                        Using client As New Net.WebClient
+                            Return client.DownloadString(Server & "quranapp.txt").Contains("app_version")
+                        End Using
+                    Catch ex As Net.WebException
+                        Return False
+                    End Try
+                End Function)
+        Global.QuranAlone.My.MySettings.Default.Item("AppInfoUrl") = Server & "quranapp.txt"
+        Global.QuranAlone.My.MySettings.Default.Item("AudioUrl") = Server & "data/"
+    End Sub
 
     Private Sub Loop_()
         Do
@@ -56,6 +78,24 @@ Public Module Ui
             Thread.Sleep(5)
         Loop
     End Sub
+
+    ' Starts what shows a message box, and returns its text once it shows; a timer reads and closes
+    ' the box, since it holds the thread until then.
+    Public Function ShowMessageOf(action As Action) As String
+        Dim message As String = Nothing
+        Using timer As New Windows.Forms.Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                       If box Is Nothing Then Return
+                                       message = Private_(Of String)(box, "msgbox_text")
+                                       box.Close()
+                                   End Sub
+            timer.Start()
+            action()
+            WaitFor(Function() message IsNot Nothing)
+        End Using
+        Return message
+    End Function
 
     ' Reads a private field or property that the program keeps to itself.
     Public Function Private_(Of T)(owner As Object, name As String) As T

@@ -8,7 +8,7 @@ Public Class Audio
     ''' <summary>
     ''' Ends with a slash, so the folder name is appended with no separator.
     ''' </summary>
-    Private Shared _PublicURL As String = "http://www.everyayah.com/data/"
+    Private Shared _PublicURL As String = My.Settings.AudioUrl
     Public Shared ReadOnly Property PublicURL As String
         Get
             Return _PublicURL
