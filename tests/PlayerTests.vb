@@ -14,17 +14,17 @@ Public Class PlayerTests
     <Fact>
     Public Sub PlayPauseAndStopReachTheDeviceWithTheCachedFile()
         Dim main = Ui.Main
-        Dim file = Cached("Ghamadi_40kbps", "002255.mp3")
+        Dim file = Cached("Ghamadi_40kbps", "113005.mp3")
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
         IO.File.WriteAllBytes(file, {1, 2, 3})
         Ui.Run(Sub()
-                   GoTo_(main, "2:255")
+                   GoTo_(main, "113:5")
                    Dim mci = main.Player1.MPlayer
                    Dim player = main.Player1
                    Call_(player, "PlayOrPause_Click", Nothing, Nothing)
                    Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.PlayState)
                    Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.Status)
-                   Assert.EndsWith("Ghamadi_40kbps\002255.mp3""", mci.Url)
+                   Assert.EndsWith("Ghamadi_40kbps\113005.mp3""", mci.Url)
                    Call_(player, "PlayOrPause_Click", Nothing, Nothing)
                    Assert.Equal(MCIAudioPlayer.PlayStates.Paused, mci.Status)
                    Call_(player, "PlayOrPause_Click", Nothing, Nothing)

@@ -5,6 +5,9 @@ Imports System.Threading
 Public Module Ui
     Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
     Private _Main As Form1
+    ' The window's title and view when it had started.
+    Public StartTitle As String
+    Public StartView As Control
 
     Public ReadOnly Property Main As Form1
         Get
@@ -18,6 +21,8 @@ Public Module Ui
                         _Main = New Form1
                         _Main.Show()
                         WaitFor(Function() Private_(Of Boolean)(_Main, "executed"))
+                        StartTitle = _Main.Text
+                        StartView = _Main.Controls(0)
                     End Sub)
             End If
             Return _Main
@@ -46,6 +51,8 @@ Public Module Ui
     End Sub
 
     Private Sub Loop_()
+        ' As Application.Run would, so that the program's Await goes on on this thread.
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Do
             Dim action As Action = Nothing
             If Work.TryTake(action, 10) Then action() Else Application.DoEvents()

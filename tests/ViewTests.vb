@@ -18,18 +18,18 @@ Public Class ViewTests
     <Fact>
     Public Sub StartShowsTheIndexWithEveryChapter()
         Dim main = Ui.Main
-        Ui.Run(Sub()
-                   Dim index = Private_(Of Index)(main, "Index1")
-                   Assert.True(main.Controls.Contains(index))
-                   Assert.Equal(114, index.Controls.OfType(Of CustomButton)().Count())
-                   Assert.Equal("Al-Fatihah - " & Form1.APP_TITLE, main.Text)
-               End Sub)
+        Dim index = Private_(Of Index)(main, "Index1")
+        Assert.Same(index, StartView)
+        Assert.Equal(114, index.Controls.OfType(Of CustomButton)().Count())
+        Assert.Equal("Al-Fatihah - " & Form1.APP_TITLE, StartTitle)
     End Sub
 
     <Fact>
     Public Sub IndexDescribesAChapterAndOpensItInTheQuranView()
         Dim main = Ui.Main
         Ui.Run(Sub()
+                   PlayerTests.GoTo_(main, "1:1")
+                   main.ToolStrip_Index.PerformClick()
                    Dim index = Private_(Of Index)(main, "Index1")
                    Dim button = index.Controls.OfType(Of CustomButton)().First(Function(b) b.Name = "2")
                    Call_(index, "chapButtons_MouseHover", button, EventArgs.Empty)
