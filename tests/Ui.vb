@@ -5,6 +5,8 @@ Imports System.Threading
 Public Module Ui
     Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
     Private _Main As Form1
+    ' The folder the tests and the program were built into.
+    Public ReadOnly Folder As String = IO.Path.GetDirectoryName(GetType(Ui).Assembly.Location)
     ' The window's title and view when it had started.
     Public StartTitle As String
     Public StartView As Control
@@ -17,7 +19,7 @@ Public Module Ui
                 thread.Start()
                 StartServer()
                 Run(Sub()
-                        IO.Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+                        IO.Directory.SetCurrentDirectory(Ui.Folder)
                         _Main = New Form1
                         _Main.Show()
                         WaitFor(Function() Private_(Of Boolean)(_Main, "executed"))
@@ -34,9 +36,9 @@ Public Module Ui
     Public Const Server As String = "http://127.0.0.1:8765/"
 
     Private Sub StartServer()
-        Dim folder = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../stubs/server"))
-        Dim python = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("python3", $"-m http.server 8765 --bind 127.0.0.1 --directory ""{folder}""") With {.UseShellExecute = False})
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() python.Kill()
+        Dim folder = IO.Path.GetFullPath(IO.Path.Combine(Ui.Folder, "../../../stubs/server"))
+        ' Its log goes nowhere, so that it holds no pipe of the runner's; it ends after 15 minutes.
+        Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sh", $"-c 'exec timeout 900 python3 -m http.server 8765 --bind 127.0.0.1 --directory ""{folder}"" >/dev/null 2>&1'") With {.UseShellExecute = False})
         WaitFor(Function()
                     Try
                         Using client As New Net.WebClient
