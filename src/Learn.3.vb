@@ -1,4 +1,4 @@
-﻿Imports QuranAlone.PaintModule
+Imports QuranAlone.PaintModule
 
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Text
