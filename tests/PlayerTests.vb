@@ -102,7 +102,7 @@ Public Class ServerTests
                    Call_(player, "PlayOrPause_Click", Nothing, Nothing)
                    WaitFor(Function() mci.Status = MCIAudioPlayer.PlayStates.Playing)
                    Assert.EndsWith("Ghamadi_40kbps\001001.mp3""", mci.Url)
-                   Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(Ui.Folder, "../../../stubs/server/data/Ghamadi_40kbps/001001.mp3")), IO.File.ReadAllBytes(first))
+                   Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(ServerFolder, "data/Ghamadi_40kbps/001001.mp3")), IO.File.ReadAllBytes(first))
 
                    player.CB_Recitors.SelectedIndex = KoranProcessor.Audio.Reciter.Afasy - 1
                    WaitFor(Function() mci.Url.EndsWith("Alafasy_64kbps\001001.mp3""") AndAlso mci.Status = MCIAudioPlayer.PlayStates.Playing)

@@ -34,11 +34,11 @@ Public Module Ui
     ' Serves stubs/server, the stand-in for the app-info file and the audio archive, with Python's
     ' http.server on this machine, and points the program's settings at it.
     Public Const Server As String = "http://127.0.0.1:8765/"
+    Public ReadOnly ServerFolder As String = IO.Path.GetFullPath(IO.Path.Combine(Folder, "../../../stubs/server"))
 
     Private Sub StartServer()
-        Dim folder = IO.Path.GetFullPath(IO.Path.Combine(Ui.Folder, "../../../stubs/server"))
         ' Its log goes nowhere, so that it holds no pipe of the runner's; it ends after 15 minutes.
-        Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sh", $"-c 'exec timeout 900 python3 -m http.server 8765 --bind 127.0.0.1 --directory ""{folder}"" >/dev/null 2>&1'") With {.UseShellExecute = False})
+        Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sh", $"-c 'exec timeout 900 python3 -m http.server 8765 --bind 127.0.0.1 --directory ""{ServerFolder}"" >/dev/null 2>&1'") With {.UseShellExecute = False})
         WaitFor(Function()
                     Try
                         Using client As New Net.WebClient
