@@ -311,6 +311,7 @@ Public Class Form1
                     Recital1.SetIndex(BookIndex)
                     Quran1.SetIndex(BookIndex.Chapter, ayat)
                     Quran1.Scroll(ayat)
+                    ComboBox_Chapters.DisplayText = Kuran.NameOfChapter(BookIndex.Chapter, Language)
                 Else
                     Label_ChapterVerse.Text = $"{BookIndex.Chapter}:{BookIndex.Verse}"
                 End If

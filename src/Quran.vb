@@ -200,8 +200,6 @@ Public Class Quran
         ' StrDup uses only the first character of its string argument, so this appends a lone
         ' carriage return, not a full vbNewLine.
         If Merge.Checked = False Then RTb_QURAN.AppendText(StrDup(1, vbNewLine))
-        ' Me_Load empties the box and starts appending the chapter.
-        Me_Load(Me, EventArgs.Empty)
     End Sub
 
     Private Sub AppendVerse(index As ChapterVerse, translation As KoranProcessor.Text.Translations)
@@ -332,7 +330,7 @@ Public Class Quran
                 currentRichTextBox.Select(start, currentRichTextBox.Text.Length - start)
                 currentRichTextBox.SelectionFont = New Font(faceFont, 14, FontStyle.Regular)
                 currentRichTextBox.SelectionColor = Color.FromArgb(90, 90, 100)
-                currentRichTextBox.SelectionAlignment = HorizontalAlignment.Left
+                If Merge.Checked = False Then currentRichTextBox.SelectionAlignment = HorizontalAlignment.Left
         End Select
 
     End Sub

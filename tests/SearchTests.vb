@@ -5,10 +5,12 @@ Public Class SearchTests
     Public Sub PositionBoxMovesEveryViewAndPutsBackAWrongEntry()
         Dim main = Ui.Main
         Ui.Run(Sub()
+                   PlayerTests.GoTo_(main, "112:1")
                    PlayerTests.GoTo_(main, "113:5")
                    Assert.Equal(New ChapterVerse(113, 5), BookIndex)
                    Assert.Equal(4, main.ComboBox_Verses.SelectedIndex)
                    Assert.Equal(112, main.ComboBox_Chapters.SelectedIndex)
+                   Assert.Equal("Al-Falaq", main.ComboBox_Chapters.DisplayText)
                    PlayerTests.GoTo_(main, "113:9")
                    Assert.Equal("113:5", main.Label_ChapterVerse.Text)
                    PlayerTests.GoTo_(main, "x")

@@ -41,6 +41,28 @@ Public Class ViewTests
                    WaitFor(Function() Not Private_(Of Boolean)(main.Quran1, "isUpdating"), 120)
                    Assert.Equal(286, Regex.Matches(box.Text, "Sample 2:\d+").Count)
                    Assert.Equal("2:1", main.Label_ChapterVerse.Text)
+                   ' Each enabled translation is listed once in the Options list, however many verses were appended.
+                   Assert.Equal(EnabledTranslations.Length, Private_(Of ListView)(main.Quran1, "listView1").Items.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MergeJoinsALongChapterIntoOneParagraphAndHighlightsTheVerse()
+        Dim main = Ui.Main
+        Ui.Run(Sub()
+                   PlayerTests.GoTo_(main, "1:1")
+                   main.ToolStrip_Quran.PerformClick()
+                   Dim quran = main.Quran1
+                   Try
+                       quran.Merge.Checked = True
+                       PlayerTests.GoTo_(main, "2:5")
+                       WaitFor(Function() Not Private_(Of Boolean)(quran, "isUpdating"), 120)
+                       Assert.Equal(286, Regex.Matches(quran.RTb_QURAN.Text, "Sample 2:\d+").Count)
+                       Assert.Single(quran.RTb_QURAN.Lines)
+                       Assert.Equal(5, Private_(Of Integer)(quran, "CurrentlyHighlightedVerse"))
+                   Finally
+                       quran.Merge.Checked = False
+                   End Try
                End Sub)
     End Sub
 
