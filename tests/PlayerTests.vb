@@ -17,43 +17,51 @@ Public Class PlayerTests
         Dim file = Cached("Ghamadi_40kbps", "113005.mp3")
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
         IO.File.WriteAllBytes(file, {1, 2, 3})
-        Ui.Run(Sub()
-                   GoTo_(main, "113:5")
-                   Dim mci = main.Player1.MPlayer
-                   Dim player = main.Player1
-                   Call_(player, "PlayOrPause_Click", Nothing, Nothing)
-                   Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.PlayState)
-                   Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.Status)
-                   Assert.EndsWith("Ghamadi_40kbps\113005.mp3""", mci.Url)
-                   Call_(player, "PlayOrPause_Click", Nothing, Nothing)
-                   Assert.Equal(MCIAudioPlayer.PlayStates.Paused, mci.Status)
-                   Call_(player, "PlayOrPause_Click", Nothing, Nothing)
-                   Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.Status)
-                   Call_(main.Player1, "Stop_Click", Nothing, Nothing)
-                   Assert.Equal(MCIAudioPlayer.PlayStates.Stopped, mci.Status)
-               End Sub)
+        Try
+            Ui.Run(Sub()
+                       GoTo_(main, "113:5")
+                       Dim mci = main.Player1.MPlayer
+                       Dim player = main.Player1
+                       Call_(player, "PlayOrPause_Click", Nothing, Nothing)
+                       Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.PlayState)
+                       Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.Status)
+                       Assert.EndsWith("Ghamadi_40kbps\113005.mp3""", mci.Url)
+                       Call_(player, "PlayOrPause_Click", Nothing, Nothing)
+                       Assert.Equal(MCIAudioPlayer.PlayStates.Paused, mci.Status)
+                       Call_(player, "PlayOrPause_Click", Nothing, Nothing)
+                       Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.Status)
+                       Call_(main.Player1, "Stop_Click", Nothing, Nothing)
+                       Assert.Equal(MCIAudioPlayer.PlayStates.Stopped, mci.Status)
+                   End Sub)
+        Finally
+            IO.File.Delete(file)
+        End Try
     End Sub
 
     <Fact>
     Public Sub AutoplayMovesTheWindowToTheNextVerseWhenOneEnds()
         Dim main = Ui.Main
-        For Each verse In {"001001.mp3", "001002.mp3"}
-            Dim file = Cached("Ghamadi_40kbps", verse)
+        Dim files = {Cached("Ghamadi_40kbps", "001001.mp3"), Cached("Ghamadi_40kbps", "001002.mp3")}
+        For Each file In files
             IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
             IO.File.WriteAllBytes(file, {1, 2, 3})
         Next
-        Ui.Run(Sub()
-                   GoTo_(main, "1:1")
-                   Call_(main.Player1, "Autoplay_Click", Nothing, Nothing)
-                   Dim mci = main.Player1.MPlayer
-                   Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.Status)
-                   ' The end-of-play notice MCI would post.
-                   mci.PlayState = MCIAudioPlayer.PlayStates.MediaEnded
-                   Assert.Equal("1:2", main.Label_ChapterVerse.Text)
-                   Assert.Equal(2, BookIndex.Verse)
-                   Assert.EndsWith("001002.mp3""", mci.Url)
-                   Call_(main.Player1, "Stop_Click", Nothing, Nothing)
-               End Sub)
+        Try
+            Ui.Run(Sub()
+                       GoTo_(main, "1:1")
+                       Call_(main.Player1, "Autoplay_Click", Nothing, Nothing)
+                       Dim mci = main.Player1.MPlayer
+                       Assert.Equal(MCIAudioPlayer.PlayStates.Playing, mci.Status)
+                       ' The end-of-play notice MCI would post.
+                       mci.PlayState = MCIAudioPlayer.PlayStates.MediaEnded
+                       Assert.Equal("1:2", main.Label_ChapterVerse.Text)
+                       Assert.Equal(2, BookIndex.Verse)
+                       Assert.EndsWith("001002.mp3""", mci.Url)
+                       Call_(main.Player1, "Stop_Click", Nothing, Nothing)
+                   End Sub)
+        Finally
+            Array.ForEach(files, AddressOf IO.File.Delete)
+        End Try
     End Sub
 End Class
 
@@ -95,20 +103,25 @@ Public Class ServerTests
         For Each file In {first, second}
             If IO.File.Exists(file) Then IO.File.Delete(file)
         Next
-        Ui.Run(Sub()
-                   PlayerTests.GoTo_(main, "1:1")
-                   Dim player = main.Player1
-                   Dim mci = player.MPlayer
-                   Call_(player, "PlayOrPause_Click", Nothing, Nothing)
-                   WaitFor(Function() mci.Status = MCIAudioPlayer.PlayStates.Playing)
-                   Assert.EndsWith("Ghamadi_40kbps\001001.mp3""", mci.Url)
-                   Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(ServerFolder, "data/Ghamadi_40kbps/001001.mp3")), IO.File.ReadAllBytes(first))
-
-                   player.CB_Recitors.SelectedIndex = KoranProcessor.Audio.Reciter.Afasy - 1
-                   WaitFor(Function() mci.Url.EndsWith("Alafasy_64kbps\001001.mp3""") AndAlso mci.Status = MCIAudioPlayer.PlayStates.Playing)
-                   Assert.True(IO.File.Exists(second))
-                   Call_(player, "Stop_Click", Nothing, Nothing)
-                   player.CB_Recitors.SelectedIndex = 0
-               End Sub)
+        Try
+            Ui.Run(Sub()
+                       PlayerTests.GoTo_(main, "1:1")
+                       Dim player = main.Player1
+                       Dim mci = player.MPlayer
+                       Call_(player, "PlayOrPause_Click", Nothing, Nothing)
+                       WaitFor(Function() mci.Status = MCIAudioPlayer.PlayStates.Playing)
+                       Assert.EndsWith("Ghamadi_40kbps\001001.mp3""", mci.Url)
+                       Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(ServerFolder, "data/Ghamadi_40kbps/001001.mp3")), IO.File.ReadAllBytes(first))
+    
+                       player.CB_Recitors.SelectedIndex = KoranProcessor.Audio.Reciter.Afasy - 1
+                       WaitFor(Function() mci.Url.EndsWith("Alafasy_64kbps\001001.mp3""") AndAlso mci.Status = MCIAudioPlayer.PlayStates.Playing)
+                       Assert.True(IO.File.Exists(second))
+                       Call_(player, "Stop_Click", Nothing, Nothing)
+                       player.CB_Recitors.SelectedIndex = 0
+                   End Sub)
+        Finally
+            IO.File.Delete(first)
+            IO.File.Delete(second)
+        End Try
     End Sub
 End Class

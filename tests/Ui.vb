@@ -37,8 +37,10 @@ Public Module Ui
     Public ReadOnly ServerFolder As String = IO.Path.GetFullPath(IO.Path.Combine(Folder, "../../../stubs/server"))
 
     Private Sub StartServer()
-        ' Its log goes nowhere, so that it holds no pipe of the runner's; it ends after 15 minutes.
-        Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sh", $"-c 'exec timeout 900 python3 -m http.server 8765 --bind 127.0.0.1 --directory ""{ServerFolder}"" >/dev/null 2>&1'") With {.UseShellExecute = False})
+        ' Its log goes nowhere, so that it holds no pipe of the runner's; sh execs into python3, so
+        ' the process started here is the server, and it is ended when the test run ends.
+        Dim serverProcess = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sh", $"-c 'exec python3 -m http.server 8765 --bind 127.0.0.1 --directory ""{ServerFolder}"" >/dev/null 2>&1'") With {.UseShellExecute = False})
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not serverProcess.HasExited Then serverProcess.Kill()
         WaitFor(Function()
                     Try
                         Using client As New Net.WebClient
