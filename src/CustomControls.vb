@@ -365,6 +365,9 @@ Public Class CustomButton
                 End If
                 '' we need to add in sections that are not curved
                 If l_curve = 0 Then
+                    ' The last pixel column and row are Width - 1 and Height - 1, so a flat border
+                    ' keeps its right and bottom lines inside the client area.
+                    If _BorderStyle = BorderStyle.FixedSingle Then l_rectangle.Size -= New Size(1, 1)
                     l_graphicsPath.AddRectangle(Rectangle.Inflate(l_rectangle, -l_borderOffset, -l_borderOffset))
                     Return l_graphicsPath
                 End If
@@ -613,7 +616,8 @@ Public Class CustomCheckedListBox
                 Dim isChecked As Boolean = MyBase.GetItemChecked(e.Index)
 
                 ' Dessine le fond de l'élément
-                e.Graphics.FillRectangle(SystemBrushes.Window, e.Bounds)
+                ' The selected item takes the highlight colours from the draw state.
+                e.DrawBackground()
 
                 ' Dessine l'image de la coche correspondant à l'état
                 Dim checkBoxPosition As New Point(e.Bounds.Left + 1, e.Bounds.Top + (e.Bounds.Height - 16) \ 2)
@@ -622,7 +626,8 @@ Public Class CustomCheckedListBox
                 CheckBoxRenderer.DrawCheckBox(e.Graphics, checkBoxPosition, If(isChecked, VisualStyles.CheckBoxState.CheckedNormal, VisualStyles.CheckBoxState.UncheckedNormal))
 
                 ' Dessine le texte de l'élément
-                TextRenderer.DrawText(e.Graphics, Items(e.Index).ToString(), Font, New Rectangle(e.Bounds.Left + 20, e.Bounds.Top, e.Bounds.Width - 20, e.Bounds.Height), SystemColors.ControlText, TextFormatFlags.VerticalCenter)
+                TextRenderer.DrawText(e.Graphics, Items(e.Index).ToString(), Font, New Rectangle(e.Bounds.Left + 20, e.Bounds.Top, e.Bounds.Width - 20, e.Bounds.Height), e.ForeColor, TextFormatFlags.VerticalCenter)
+                e.DrawFocusRectangle()
 
             Catch
             End Try

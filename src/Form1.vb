@@ -645,10 +645,8 @@ Public Class Form1
 
     Private Sub CustomPanel_TopMenu_Paint(sender As Object, e As PaintEventArgs) Handles CustomPanel_TopMenu.Paint
 
-        Using e
-            e.Graphics.DrawRectangle(Pens.MintCream, New Rectangle(0, 0, Me.CustomPanel_TopMenu.ClientSize.Width - 1, Me.CustomPanel_TopMenu.ClientSize.Height - 1))
-            e.Graphics.DrawRectangle(Pens.White, New Rectangle(1, 1, Me.CustomPanel_TopMenu.ClientSize.Width - 3, Me.CustomPanel_TopMenu.ClientSize.Height - 3))
-        End Using
+        e.Graphics.DrawRectangle(Pens.MintCream, New Rectangle(0, 0, Me.CustomPanel_TopMenu.ClientSize.Width - 1, Me.CustomPanel_TopMenu.ClientSize.Height - 1))
+        e.Graphics.DrawRectangle(Pens.White, New Rectangle(1, 1, Me.CustomPanel_TopMenu.ClientSize.Width - 3, Me.CustomPanel_TopMenu.ClientSize.Height - 3))
     End Sub
 
 

@@ -130,7 +130,7 @@ Public Module Globals
         Dim propertyIndex = data.IndexOf($"$decl['{propertyName}']")
         Dim propertyEndIndex = propertyIndex + data.Remove(0, propertyIndex).IndexOf("];") + 2
 
-        Dim propertyValue As String = data.Trim().Substring(propertyIndex, propertyEndIndex - propertyIndex).Trim()
+        Dim propertyValue As String = data.Substring(propertyIndex, propertyEndIndex - propertyIndex).Trim()
         Dim eq = propertyValue.IndexOf("=")
         ' After the '=', the value is trimmed and the leading '[' is dropped. The next line drops
         ' the trailing "];".

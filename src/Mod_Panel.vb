@@ -10,9 +10,10 @@ Public Class Mod_Panel
         InitializeComponent()
         ' This avoids the ugly flicker that can occur with Double Buffered controls.
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor, True)
-        ' This must follow SetStyle, because a Transparent BackColor is rejected unless
-        ' SupportsTransparentBackColor is already on.
-        Me.BackColor = Color.Transparent
+        ' This must follow SetStyle, because a see-through BackColor is rejected unless
+        ' SupportsTransparentBackColor is already on. The designer leaves the default Opacity
+        ' out, so it is applied here.
+        Me.Opacity = _Opacity
     End Sub
 #End Region
 

@@ -167,7 +167,9 @@ Public Class Quran
             RTb_QURAN.ScrollToCaret()
         End If
 
-        If Merge.Checked AndAlso CheckedTranslations.Count = 1 Then
+        ' A verse the chapter does not have, such as a target kept from a longer chapter, is not
+        ' highlighted.
+        If Merge.Checked AndAlso CheckedTranslations.Count = 1 AndAlso VerseLocations(CheckedTranslations(0)).ContainsKey(verse) Then
             Dim singleTranslation As KoranProcessor.Text.Translations = CheckedTranslations(0)
             ' Restores the previous verse's background before marking the new one, so only one
             ' verse is highlighted.
@@ -179,8 +181,6 @@ Public Class Quran
 
             CurrentlyHighlightedVerse = verse
 
-            ' The verse must be recorded for this translation, or the lookup throws
-            ' KeyNotFoundException.
             Dim verseInTextBox = VerseLocations(singleTranslation)(verse)
             Dim HighlightColor As Color = Color.FromArgb(230, 230, 240)
             RTb_QURAN.Select(verseInTextBox.StartIndex, verseInTextBox.Length)
@@ -456,7 +456,7 @@ Public Class Quran
         Dim zoomStep As Single = 0.3F
         ' RichTextBox accepts zoom factors only strictly between 1/64 and 64. From the default
         ' 0.8, the steps give 0.5 and 0.2, then stop.
-        If RTb_QURAN.ZoomFactor - zoomStep > 0.015625F Then
+        If Zoom - zoomStep > 0.015625F Then
             Zoom = Zoom - zoomStep
             RTb_QURAN.ZoomFactor = Zoom
         End If
@@ -465,7 +465,7 @@ Public Class Quran
     Private Sub ZoomIncrease_LinkClicked(sender As Object, e As MouseEventArgs) Handles CustomButton2.MouseClick
         Dim zoomStep As Single = 0.4F
         ' Increase steps of 0.4 keep the factor below 6.
-        If RTb_QURAN.ZoomFactor + zoomStep < 6 Then
+        If Zoom + zoomStep < 6 Then
             Zoom = Zoom + zoomStep
 
             RTb_QURAN.ZoomFactor = Zoom

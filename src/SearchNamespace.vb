@@ -32,8 +32,13 @@ Public Class SearchNamespace
         rtb.SelectionStart = 0 : rtb.SelectionLength = 0 : rtb.DeselectAll()
     End Function
     Public Shared Function FindAllCases(buffer As String, pattern As String, Optional regexOption As RegexOptions = RegexOptions.IgnoreCase) As Integer
-        Dim findCases As MatchCollection = Regex.Matches(buffer, pattern, regexOption)
-        Return findCases.Count
+        ' A keyword that is not a valid pattern, such as "(", counts no cases.
+        Try
+            Dim findCases As MatchCollection = Regex.Matches(buffer, pattern, regexOption)
+            Return findCases.Count
+        Catch ex As ArgumentException
+            Return 0
+        End Try
     End Function
     Public Shared Function FindOnce(ByRef Search_StartIndex As Integer, Buffer As String, SearchText As String, Direction As Direction,
                                     Optional IgnoreCase As RegexOptions = RegexOptions.IgnoreCase) As Integer
@@ -54,8 +59,13 @@ Public Class SearchNamespace
         End If
 
         ' RightToLeft yields matches from the end backward, so findCases(0) is then the last match
-        ' in the text.
-        Dim findCases As MatchCollection = Regex.Matches(Buffer, SearchText, IgnoreCase Or If(Direction = Direction.Up, RegexOptions.RightToLeft, 0))
+        ' in the text. A keyword that is not a valid pattern finds nothing.
+        Dim findCases As MatchCollection
+        Try
+            findCases = Regex.Matches(Buffer, SearchText, IgnoreCase Or If(Direction = Direction.Up, RegexOptions.RightToLeft, 0))
+        Catch ex As ArgumentException
+            StaticBlock = True : Return 0
+        End Try
 
         ' No match re-arms the index-0 behaviour.
         If findCases.Count = 0 Then StaticBlock = True : Return 0

@@ -10,7 +10,8 @@ Public Class SearchPreview
     End Sub
 
     Private Sub CopyButton_Click(sender As Object, e As EventArgs) Handles CopyButton.Click
-        Clipboard.SetText(RTB.Text)
+        ' Clipboard.SetText refuses an empty string, so an empty preview copies nothing.
+        If RTB.Text <> "" Then Clipboard.SetText(RTB.Text)
     End Sub
 
     Private Sub RedirectButton_Click(sender As Object, e As EventArgs) Handles RedirectButton.Click

@@ -12,7 +12,7 @@ Public Class SearchSimple
             _DisplayText = value
             ' While the control has focus, a language change does not overwrite what the user is
             ' typing.
-            If Not Me.Focused Then
+            If Not Me.ContainsFocus Then
                 TextBox_Search.Text = value
             End If
         End Set
@@ -153,9 +153,7 @@ Public Class SearchSimple
     End Sub
 
     Private Sub Me_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
-        Using e
-            e.Graphics.DrawRectangle(_borderColor, New Rectangle(0, 0, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1))
-        End Using
+        e.Graphics.DrawRectangle(_borderColor, New Rectangle(0, 0, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1))
     End Sub
 
     Private Sub TextBox_Search_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles TextBox_Search.MouseDoubleClick

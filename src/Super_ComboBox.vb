@@ -223,8 +223,6 @@ Public Class Super_ComboBox
             Exit Sub
         End If
 
-        Using pe As PaintEventArgs = e
-
             Dim ForeColorBrush = New SolidBrush(ForeColor) 'Brush for a text drawing
 
             If DroppedDown Then 'if a drop-down is triggered
@@ -272,13 +270,11 @@ Public Class Super_ComboBox
                 Dim ts = e.Graphics.MeasureString(text, Font).ToSize
                 ' Aligns the text to the bottom, e.g. a height of 22 with 15 px text gives y = 5.
                 Dim point = New Point(2, _ButtonArea.Height - ts.Height - 2)
-                CreateGraphics().DrawString(text, Font, ForeColorBrush, point)
+                e.Graphics.DrawString(text, Font, ForeColorBrush, point)
             End If
 
             'We dispose of our brush
             ForeColorBrush.Dispose()
-
-        End Using
 
     End Sub
 

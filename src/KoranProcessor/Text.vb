@@ -112,13 +112,13 @@ Public Class Text
                         ' translation instead of throwing.
                         DictTrVerse(translation) = dict
 
-                        ' Each line reads "key text", e.g. "[2:255] ...". Order By compares the
-                        ' keys as strings, so lines follow the key text rather than chapter and
-                        ' verse numbers.
+                        ' Each line reads "key text", e.g. "[2:255] ...". Lines follow the chapter
+                        ' and verse numbers, so 2:255 comes before 10:1 and chapters stay whole.
                         Dim buffer As String =
                             String.Join(vbCrLf,
                             From kvp In dict
-                            Order By kvp.Key
+                            Let cv = kvp.Key.Trim("["c, "]"c).Split(":"c)
+                            Order By CInt(cv(0)), CInt(cv(1))
                             Select $"{kvp.Key} {kvp.Value}")
 
                         ' A translation without a Kitab still gets its dictionary, so only the
@@ -523,8 +523,8 @@ Public Class Text
         cleaning = cleaning.Replace(vbCr, "")
         cleaning = cleaning.Replace(vbCrLf, "")
         cleaning = cleaning.Replace(vbTab, "")
-        ' Double spaces are deleted, not collapsed, so "a  b" becomes "ab".
-        cleaning = cleaning.Replace("  ", "")
+        ' Double spaces are collapsed, so "a  b" becomes "a b".
+        cleaning = cleaning.Replace("  ", " ")
 
         Select Case translation
 
