@@ -6,6 +6,8 @@ Partial Class MCIAudioPlayer
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
+            ' An open device is closed with the control.
+            If disposing AndAlso Ready Then Do_Close()
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If

@@ -160,8 +160,10 @@ Public Class MCIAudioPlayer
     Private Function MakeReady() As Boolean
         ' Url holds the path already quoted (Player stores it so), so spaces in it survive command
         ' parsing. Volume is reapplied because a newly opened device does not keep the earlier level.
+        ' Length is read from the opened device; Val stops at the reply's end.
         If mciSendString("open " & Url & " type mpegvideo alias mp3", "", 0, hwnd) = MCI_SUCCESS Then
             Ready = True
+            _MediaLength = CULng(Val(_Length()))
             Set_MCI_Volume(Volume)
         Else
             Ready = False

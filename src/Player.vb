@@ -94,11 +94,11 @@ Partial Public Class Player
             If IO.File.Exists(FullPathToFile()) Then
                 If New IO.FileInfo(FullPathToFile()).Length < 1 Then
                     IO.File.Delete(FullPathToFile())
-                    hc.DownloadDataAsync(New Uri(url))
+                    hc.DownloadDataAsync(New Uri(url), FullPathToFile())
                     AddHandler hc.DownloadDataCompleted, AddressOf AsyncDownloadEnded
                 End If
             Else
-                hc.DownloadDataAsync(New Uri(url))
+                hc.DownloadDataAsync(New Uri(url), FullPathToFile())
                 AddHandler hc.DownloadDataCompleted, AddressOf AsyncDownloadEnded
             End If
         Catch ex As Exception
@@ -113,8 +113,9 @@ Partial Public Class Player
             Try
                 Dim data() As Byte = e.Result
                 ' The file is written only once the whole body has arrived, so Pending sees it
-                ' only after the download completes.
-                IO.File.WriteAllBytes(FullPathToFile(), data)
+                ' only after the download completes. It goes to the file the download was started
+                ' for, even if the verse or reciter has changed since.
+                IO.File.WriteAllBytes(CStr(e.UserState), data)
             Catch ex As Exception
                 ' Reading e.Result throws when the download failed or was cancelled.
                 RemoveHandler hc.DownloadDataCompleted, AddressOf AsyncDownloadEnded
@@ -334,9 +335,11 @@ Partial Public Class Player
         While countDown.IsRunning
             If thr_CancellationPending Then
                 ' DisposeThread and the click handlers touch controls and the WebClient, so they
-                ' are marshalled to the UI thread.
+                ' are marshalled to the UI thread. While AutoPlay or Repeat is on, a new wait starts
+                ' for the verse and reciter now set, since their play call found this one alive.
                 Invoke(Sub()
                            DisposeThread()
+                           If AutoPlay OrElse Repeat Then thr_start()
                        End Sub)
                 Return
             End If
@@ -462,12 +465,10 @@ Partial Public Class Player
     End Sub
 
     Private Sub KuranPlayer_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
-        Using e
-            ' The border lines run only from the combo box's right edge to the control's right
-            ' edge.
-            e.Graphics.DrawLine(_borderColor, CB_Recitors.Right, 0, ClientRectangle.Width - 1, 0)
-            e.Graphics.DrawLine(_borderColor, CB_Recitors.Right, ClientRectangle.Height - 1, ClientRectangle.Width - 1, ClientRectangle.Height - 01)
-        End Using
+        ' The border lines run only from the combo box's right edge to the control's right
+        ' edge.
+        e.Graphics.DrawLine(_borderColor, CB_Recitors.Right, 0, ClientRectangle.Width - 1, 0)
+        e.Graphics.DrawLine(_borderColor, CB_Recitors.Right, ClientRectangle.Height - 1, ClientRectangle.Width - 1, ClientRectangle.Height - 01)
     End Sub
 
     Private Sub KuranPlayer_BackColorChanged(sender As Object, e As EventArgs) Handles MyBase.BackColorChanged

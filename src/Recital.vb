@@ -275,7 +275,10 @@ Public Class Recital
     ''' </summary>
     Private Sub autoShrink(translation As KoranProcessor.Text.Translations, index As ChapterVerse, fontPattern As String, zooming As Single)
         'Shrink to fit
-        Dim lineHeight As Single = CreateGraphics().MeasureString(fontPattern, displayFont).Height
+        Dim lineHeight As Single
+        Using measuring As Graphics = CreateGraphics()
+            lineHeight = measuring.MeasureString(fontPattern, displayFont).Height
+        End Using
         RecitalRTB1.Height = CInt(lineHeight)
         Dim linenumber = 1
         Do While True
@@ -310,8 +313,9 @@ Public Class Recital
 
         ' If the bottom-pinned box would rise above y = 100, the verse is redrawn 0.15 smaller.
         ' For example, with a height of 349 this happens once the box is taller than 229 px. Only
-        ' this rendering is reduced; the Zoom property keeps the user's value.
-        If RecitalRTB1.Top < 100 Then
+        ' this rendering is reduced; the Zoom property keeps the user's value. It stops while a
+        ' step would leave no font size, so a short control keeps the smallest rendering.
+        If RecitalRTB1.Top < 100 AndAlso zooming > 0.15 Then
             Dim adjustedZoom As Single = zooming - 0.15
             _Index = index
             If Not Kuran.Loading Then
@@ -325,14 +329,13 @@ Public Class Recital
     End Sub
 
     Protected Overrides Sub OnPaintBackground(ByVal e As System.Windows.Forms.PaintEventArgs)
-        Using e
-            e.Graphics.Clear(Me.BackColor)
-            If Style.Checked Then
-                e.Graphics.DrawImageUnscaled(Layer(New Size(RecitalRTB1.Width + 10, RecitalRTB1.Height + 10)), RecitalRTB1.Location.X - 5, RecitalRTB1.Location.Y - 5)
-            End If
-        End Using
-
-        MyBase.OnPaint(e)
+        ' The whole background is painted here, so the base background pass is not needed.
+        e.Graphics.Clear(Me.BackColor)
+        If Style.Checked Then
+            Using layerImage As Bitmap = Layer(New Size(RecitalRTB1.Width + 10, RecitalRTB1.Height + 10))
+                e.Graphics.DrawImageUnscaled(layerImage, RecitalRTB1.Location.X - 5, RecitalRTB1.Location.Y - 5)
+            End Using
+        End If
     End Sub
 
     Private Sub RecitalContainer_GotFocus(sender As Object, e As EventArgs) Handles Me.GotFocus
@@ -805,7 +808,8 @@ Public Class Recital
     Dim signedGuid As Guid
     Private Sub StartThread()
         signedGuid = Guid.NewGuid
-        Dim CurrentThread As New Thread(Sub() Thread_AutoMoveSleep(signedGuid))
+        ' A background thread, so a sleeping cycle does not keep the closing program alive.
+        Dim CurrentThread As New Thread(Sub() Thread_AutoMoveSleep(signedGuid)) With {.IsBackground = True}
         CurrentThread.Start()
     End Sub
 

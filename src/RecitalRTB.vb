@@ -23,9 +23,10 @@ Public Class RecitalRTB
             Return GetScrollPos(Me.Handle, SB_HORZ)
         End Get
         Set(ByVal Value As Integer)
-            ' SetScrollPos only moves the scroll bar thumb; the text itself does not scroll with
-            ' it.
+            ' SetScrollPos only moves the scroll bar thumb, so the text is then scrolled to the
+            ' same position.
             SetScrollPos(Me.Handle, SB_HORZ, Value, True)
+            SendMessage(Me.Handle, WM_HSCROLL, New IntPtr(Value * &H10000 + SB_THUMBPOSITION), IntPtr.Zero)
         End Set
     End Property
 
@@ -35,6 +36,7 @@ Public Class RecitalRTB
         End Get
         Set(ByVal Value As Integer)
             SetScrollPos(Me.Handle, SB_VERT, Value, True)
+            SendMessage(Me.Handle, WM_VSCROLL, New IntPtr(Value * &H10000 + SB_THUMBPOSITION), IntPtr.Zero)
         End Set
     End Property
 #End Region
@@ -98,6 +100,8 @@ Public Class RecitalRTB
     Public Const SB_LINEDOWN As Integer = 1
     Public Const SB_PAGEUP As Integer = 2
     Public Const SB_PAGEDOWN As Integer = 3
+    Public Const SB_THUMBPOSITION As Integer = 4
+    Public Const WM_HSCROLL As Integer = &H114
 
     Private Sub Me_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Up Then
@@ -112,6 +116,10 @@ Public Class RecitalRTB
 
     Private Sub Me_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         ' A zero Delta falls through to the page-down branch.
+        ' Marked handled where the framework allows it, so the native control does not scroll its
+        ' own lines on top of the page.
+        Dim wheel = TryCast(e, HandledMouseEventArgs)
+        If wheel IsNot Nothing Then wheel.Handled = True
         If e.Delta > 0 Then ' Mouse wheel scrolled forwards (up)
             SendMessage(Me.Handle, WM_VSCROLL, SB_PAGEUP, IntPtr.Zero)
         Else
@@ -187,11 +195,13 @@ Public Class RecitalRTB
         Or EditControl.Handle.ToInt32 < 110 Then
             Err.Raise(ERR_TEXT_CONTROL_EXPECTED, , ERR_TEXT_CONTROL_EXPECTED_MSG)
         End If
+        ' A failed check is raised to the caller once trapping is off.
+        Dim checkError As Integer = Err.Number
         Err.Clear()
         On Error GoTo 0
+        If checkError <> 0 Then Err.Raise(ERR_TEXT_CONTROL_EXPECTED, , ERR_TEXT_CONTROL_EXPECTED_MSG)
 
-        ' Error trapping is off by now, so a Nothing EditControl throws here; the result is the
-        ' zero-based index of the top visible line.
+        ' The result is the zero-based index of the top visible line.
         lngResult = SendMessage(EditControl.Handle, _
                                 EM_GETFIRSTVISIBLELINE, New IntPtr(0), _
                                 New IntPtr(0)).ToInt32

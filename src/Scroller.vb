@@ -54,7 +54,7 @@ Public Class Scroller
             Dim thumbYPosition As Integer = CInt(Me.UpperHeight + (percentage * scrollableHeight))
             Return New Rectangle(0, thumbYPosition, (Me.ClientSize.Width), ThumbHeight)
         Catch ex As Exception
-            Return New Rectangle(0, ThumbHeight, (Me.ClientSize.Width), ThumbHeight)
+            Return New Rectangle(0, Me.UpperHeight, (Me.ClientSize.Width), ThumbHeight)
         End Try
     End Function
     Public Function CalculateDraggerRect() As Rectangle
@@ -63,9 +63,9 @@ Public Class Scroller
         y = Math.Max(Me.UpperRect.Bottom, Math.Min(y, Me.LowerRect.Top - ThumbHeight))
         Dim r As New Rectangle(0, y, Me.ClientSize.Width, ThumbHeight)
         ' Turns the clamped top back into a value. Example: y 92, Height 200, arrows 20 each,
-        ' thumb 16 gives 72 / 144 * 100 = 50. It writes _value directly and raises Scrolls, so
-        ' every repaint during a drag moves the text.
-        _value = CInt(((y - UpperRect.Bottom) / (Me.Height - UpperRect.Height - LowerRect.Height - ThumbHeight)) * (Maximum - Minimum)) + Minimum
+        ' thumb 16 gives 72 / 144 * 100 = 50. A thumb that fills the track gives Minimum. It
+        ' writes _value directly and raises Scrolls, so every repaint during a drag moves the text.
+        _value = CInt(((y - UpperRect.Bottom) / Math.Max(1, Me.Height - UpperRect.Height - LowerRect.Height - ThumbHeight)) * (Maximum - Minimum)) + Minimum
         RaiseEvent Scrolls(Me, EventArgs.Empty)
         Return r
     End Function
@@ -179,12 +179,16 @@ Public Class Scroller
     Private Sub Me_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
         With e.Graphics()
             .SmoothingMode = SmoothingMode.AntiAlias
-            .FillRectangle(New SolidBrush(Me.UpperButtonColor), Me.UpperRect)
-            .FillRectangle(New SolidBrush(Me.LowerButtonColor), Me.LowerRect)
+            Using upperBrush As New SolidBrush(Me.UpperButtonColor), lowerBrush As New SolidBrush(Me.LowerButtonColor)
+                .FillRectangle(upperBrush, Me.UpperRect)
+                .FillRectangle(lowerBrush, Me.LowerRect)
+            End Using
             ' While dragging, the thumb follows the mouse, and drawing it also updates the value;
             ' otherwise the thumb is placed from the stored value.
             Dim ThumbRect As Rectangle = If(dragging, Me.CalculateDraggerRect, CalculateRectangleFromValue(_value))
-            .FillRectangle(New SolidBrush(Me.ThumbColor), ThumbRect)
+            Using thumbBrush As New SolidBrush(Me.ThumbColor)
+                .FillRectangle(thumbBrush, ThumbRect)
+            End Using
         End With
     End Sub
     Private dragging As Boolean = False
@@ -358,24 +362,23 @@ Public Class RichTextBoxScrollSync
 
         ' Set the scroller properties
         _scroller.Minimum = 0
+        ' Maximum is the last line the view can start at, e.g. 50 lines with 20 visible give 30.
         ' Empty text still counts one line, so Maximum is 0.
-        _scroller.Maximum = Math.Max(0, totalLines - 1) ' Adjust for zero-based line index
+        _scroller.Maximum = Math.Max(0, totalLines - visibleLineCount)
         _scroller.LargeChange = Math.Max(1, visibleLineCount) ' Set to visible line count
         _scroller.SmallChange = 1         ' Minimum scroll step
 
-        ' Update the scrollbar's value based on the first visible line
-        If Not suppressScrollerEvent Then
-            ' Caps the value at the last line that still fills the view. Example: 50 lines with 20
-            ' visible gives Maximum 49, LargeChange 20 and a cap of 30.
-            _scroller.Value = Math.Min(firstVisibleLine, _scroller.Maximum - _scroller.LargeChange + 1)
+        ' Update the scrollbar's value based on the first visible line, unless the scroller itself
+        ' is moving the text; its own value then stands.
+        If Not suppressRtbScrollEvent Then
+            _scroller.Value = firstVisibleLine
         End If
     End Sub
 
     Private Sub OnRichTextBoxScroll(sender As Object, e As EventArgs)
         If suppressRtbScrollEvent Then Return
         Try
-            ' Stops UpdateScrollBar from assigning the value while the text box itself is
-            ' scrolling.
+            ' Keeps the scroller from moving the text back while the text box itself is scrolling.
             suppressScrollerEvent = True ' Suppress scroller updates during internal adjustments
             UpdateScrollBar()
         Finally
@@ -384,16 +387,16 @@ Public Class RichTextBoxScrollSync
     End Sub
 
     Private Sub OnRichTextBoxSelectionChanged(sender As Object, e As EventArgs)
-        ' ScrollToLine moves the caret and lands here as well; setting Value raises no Scrolls, so
-        ' this does not loop.
+        ' ScrollToLine moves the caret and lands here as well; UpdateScrollBar then keeps the
+        ' scroller's value, and setting Value raises no Scrolls, so this does not loop.
         UpdateScrollBar()
     End Sub
 
     Private Sub Scroller_Scrolls(sender As Object, e As EventArgs)
         If suppressScrollerEvent Then Return
         Try
-            ' ScrollToCaret raises VScroll; this flag keeps that echo from writing back into the
-            ' scroller while it is being dragged or stepped.
+            ' ScrollToCaret raises VScroll and SelectionChanged; this flag keeps those echoes from
+            ' writing back into the scroller while it is being dragged or stepped.
             suppressRtbScrollEvent = True ' Suppress RTB updates during scroller-triggered changes
             ScrollToLine(_scroller.Value)
         Finally
@@ -405,9 +408,12 @@ Public Class RichTextBoxScrollSync
         ' Get the character index of the first visible character in the specified line
         Dim charIndex As Integer = _rtb.GetFirstCharIndexFromLine(lineNumber)
 
-        ' Set the caret position to make this line visible
+        ' Set the caret position to make this line the first visible one
         If charIndex >= 0 Then
-            ' Moving the caret replaces any selection the reader had.
+            ' Moving the caret replaces any selection the reader had. The caret goes to the end
+            ' first, so scrolling back up to the line puts it at the top of the view.
+            _rtb.SelectionStart = _rtb.TextLength
+            _rtb.ScrollToCaret()
             _rtb.SelectionStart = charIndex
             _rtb.ScrollToCaret()
         End If

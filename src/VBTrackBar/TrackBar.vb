@@ -51,7 +51,8 @@ Namespace VBTrackBar
                 If value <> Nothing Then
                     Needle1.Width = Math.Min(value, ClientSize.Width / 5)
                     Needle1.Refresh()
-                    Me.Invalidate()
+                    ' The track area depends on the needle width, so it is laid out again.
+                    OnSizeChanged(EventArgs.Empty)
                 End If
             End Set
         End Property
@@ -111,13 +112,13 @@ Namespace VBTrackBar
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            Using pe As PaintEventArgs = e
+            Using linePen As New Pen(ForeColor, 2.5F)
                 Dim gr As Graphics = e.Graphics
                 gr.Clear(BackColor)
                 Dim p1 As New Point(Area.X, (Area.Height / 2))
                 ' The line runs under the needle's centre positions, e.g. from 10 to 210.
                 Dim p2 = New Point(CInt(Needle1.Width / 2) + Area.Width, (Area.Height / 2))
-                gr.DrawLine(New Pen(ForeColor, 2.5F), p1, p2)
+                gr.DrawLine(linePen, p1, p2)
             End Using
             MyBase.OnPaint(e)
         End Sub
