@@ -64,7 +64,8 @@ Partial Public Class Learn
 
     Private Sub DrawLearnAlphabet()
 
-        For Each c As Control In Me.Panel_Letters.Controls
+        ' A copy is walked, since disposing a button removes it from the panel.
+        For Each c As Control In Me.Panel_Letters.Controls.Cast(Of Control).ToArray()
             If TypeOf c Is Button Then
                 Dim btn As Button = CType(c, Button)
                 AddHandler c.MouseClick, AddressOf Letter_Clicked
@@ -118,7 +119,7 @@ Partial Public Class Learn
         Me.Panel_Letters.AutoScroll = True
     End Sub
     Private Sub DrawAlphabetTab()
-        For Each c As Control In Me.PanelALPHABET.Controls
+        For Each c As Control In Me.PanelALPHABET.Controls.Cast(Of Control).ToArray()
             If TypeOf c Is Label Then
                 Dim Labl As Label = CType(c, Label)
 
@@ -175,21 +176,20 @@ Partial Public Class Learn
     End Sub
 
     Private Sub LetterPaint(sender As Object, e As PaintEventArgs)
-        Using e
             Dim btn As Button = CType(sender, Button)
             For i = 1 To 28
                 If GetInfoFromAlphabet(i, Script.LETTER).Split("|"c)(0) = btn.Text Then
                     ' The transliteration must contain "|", because the pronunciation is the part
                     ' after it. Without "|", Split(...)(1) throws.
                     Dim LetterPhonetics As String = GetInfoFromAlphabet(i, Script.TRANSLITERATION).Split("|")(1).ToUpper.Replace("/", ", ")
-                    Dim Efont As New Drawing.Font("Century Gothic", 8)
-                    ' Draws the same pronunciation text as Label_Prononciation in the button's
-                    ' top-left corner.
-                    e.Graphics.DrawString(LetterPhonetics, Efont, Brushes.DarkGray, 1, 0)
+                    Using Efont As New Drawing.Font("Century Gothic", 8)
+                        ' Draws the same pronunciation text as Label_Prononciation in the button's
+                        ' top-left corner.
+                        e.Graphics.DrawString(LetterPhonetics, Efont, Brushes.DarkGray, 1, 0)
+                    End Using
                     Exit For
                 End If
             Next
-        End Using
     End Sub
 
     Private Sub Letter_Clicked(ByVal sender As Object, ByVal e As EventArgs)

@@ -11,7 +11,7 @@ Partial Public Class Learn
     ''' 20, 60 and column 1 fills 0, 40, 80. row holds the x offset of the current column.
     ''' </summary>
     Private Sub Panel1_Paint(sender As Object, e As PaintEventArgs) Handles Panel1.Paint
-        Using e
+        Using gridBrush As New SolidBrush(Color.FromArgb(50, Color.FromKnownColor(KnownColor.ActiveCaption))), letterBrush As New SolidBrush(Color.FromArgb(170, Color.FromKnownColor(KnownColor.DodgerBlue)))
             Using gp As New GraphicsPath
 
                 Dim rectH As Integer = 20
@@ -27,8 +27,8 @@ Partial Public Class Learn
                     row += rectH
                 Loop While row < Me.Panel1.Width
                 e.Graphics.Clear(Panel1.BackColor)
-                e.Graphics.FillPath(New SolidBrush(Color.FromArgb(50, Color.FromKnownColor(KnownColor.ActiveCaption))), gp)
-                e.Graphics.FillPath(New SolidBrush(Color.FromArgb(170, Color.FromKnownColor(KnownColor.DodgerBlue))), gpp)
+                e.Graphics.FillPath(gridBrush, gp)
+                e.Graphics.FillPath(letterBrush, gpp)
             End Using
         End Using
     End Sub
@@ -43,9 +43,9 @@ Partial Public Class Learn
     ''' </summary>
     Private Sub RelocateLabels()
         Label1_Begin.Left = Canvas1.Right - Label1_Begin.Width - 5
-        Label_Begin2.Left = Canvas1.Right - Label_Begin2.Width + 5
+        Label_Begin2.Left = Canvas1.Right - Label_Begin2.Width - 5
 
-        Label1_Medial.Left = (Canvas1.Left + Canvas1.Width) \ 2 - Label1_Medial.Width \ 2
+        Label1_Medial.Left = Canvas1.Left + Canvas1.Width \ 2 - Label1_Medial.Width \ 2
         ' Centres Label_Medial2 under Label1_Medial. For example, a Left of 200 and a width of 60
         ' put the centre at 230, so a 40-wide label gets Left 210.
         Label_Medial2.Left = Label1_Medial.Left + Label1_Medial.Width \ 2 - Label_Medial2.Width \ 2
@@ -65,22 +65,23 @@ Partial Public Class Learn
             .FillMode = FillMode.Winding
             Dim format As StringFormat = StringFormat.GenericDefault
             Dim em_size As Integer = 140
-            Dim font1 As New Font(Me.Font.FontFamily, em_size, FontStyle.Bold)
-            Dim strSize As Size = Me.CreateGraphics.MeasureString(begin, font1).ToSize
+            Using font1 As New Font(Me.Font.FontFamily, em_size, FontStyle.Bold), measuring As Graphics = Me.CreateGraphics()
+            Dim strSize As Size = measuring.MeasureString(begin, font1).ToSize
             Dim strlocation As New Point(Panel1.Width - strSize.Width, (Panel1.Height - strSize.Height) \ 2 + 20)
             ' Nothing compares as 0 here, so a string that measures zero wide or high adds nothing
             ' to the path.
             If Not (strSize.Width = Nothing Or strSize.Height = Nothing) Then Call .AddString(begin, font1.FontFamily, font1.Style, em_size, strlocation, format)
 
-            strSize = Me.CreateGraphics.MeasureString(medial, font1).ToSize
+            strSize = measuring.MeasureString(medial, font1).ToSize
             strlocation = New Point((Panel1.Width - strSize.Width) \ 2, (Panel1.Height - strSize.Height) \ 2 + 20)
             If Not (strSize.Width = Nothing Or strSize.Height = Nothing) Then Call .AddString(medial, font1.FontFamily, font1.Style, em_size, strlocation, format)
 
-            strSize = Me.CreateGraphics.MeasureString(final, font1).ToSize
+            strSize = measuring.MeasureString(final, font1).ToSize
             strlocation = New Point(0, (Panel1.Height - strSize.Height) \ 2 + 20)
             If Not (strSize.Width = Nothing Or strSize.Height = Nothing) Then
                 Call .AddString(final, font1.FontFamily, font1.Style, em_size, strlocation, format)
             End If
+            End Using
             ' Turns the glyph curves into line segments before the path is returned.
             .Flatten()
         End With

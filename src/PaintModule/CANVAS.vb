@@ -50,11 +50,11 @@ Public Class CANVAS : Inherits UserControl
             If isDrawing Then
                 isDrawing = False
 
-                Using g As Graphics = Graphics.FromImage(BUFFER)
+                Using g As Graphics = Graphics.FromImage(BUFFER), strokeBrush As New SolidBrush(_BrushColor)
                     g.SmoothingMode = SmoothingMode.HighSpeed
                     GraphicsPath1.Flatten()
                     GraphicsPath1.FillMode = FillMode.Winding
-                    g.FillPath(New SolidBrush(_BrushColor), GraphicsPath1)
+                    g.FillPath(strokeBrush, GraphicsPath1)
                 End Using
                 GraphicsPath1.Reset()
                 ' Passes a copy so handlers never hold the live buffer.
@@ -85,6 +85,7 @@ Public Class CANVAS : Inherits UserControl
             ' The size is set first. Its SizeChanged copy of the old buffer is then replaced by
             ' the bitmap below.
             MyBase.Size = New Size(bmp.Width, bmp.Height)
+            BUFFER.Dispose()
             BUFFER = New Bitmap(bmp)
         Else
             Using g As Graphics = Graphics.FromImage(BUFFER)
@@ -96,11 +97,13 @@ Public Class CANVAS : Inherits UserControl
     End Sub
 
     Private Sub Me_SizeChanged(sender As Object, e As EventArgs) Handles MyBase.SizeChanged
-        ' Keeps the drawing at the top-left. Growing adds transparent area and shrinking crops.
-        Dim bitmap1 As New Bitmap(ClientSize.Width, ClientSize.Height)
-        Dim g As Graphics = Graphics.FromImage(bitmap1)
-        g.SmoothingMode = SmoothingMode.HighSpeed
-        g.DrawImageUnscaled(BUFFER, 0, 0)
+        ' Keeps the drawing at the top-left. Growing adds transparent area and shrinking crops. A
+        ' side of zero, as in a minimized form, keeps one pixel, since a bitmap needs one.
+        Dim bitmap1 As New Bitmap(Math.Max(1, ClientSize.Width), Math.Max(1, ClientSize.Height))
+        Using g As Graphics = Graphics.FromImage(bitmap1)
+            g.SmoothingMode = SmoothingMode.HighSpeed
+            g.DrawImageUnscaled(BUFFER, 0, 0)
+        End Using
         BUFFER.Dispose()
         BUFFER = New Bitmap(bitmap1)
         bitmap1.Dispose()
@@ -109,17 +112,17 @@ Public Class CANVAS : Inherits UserControl
 
     End Sub
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
-        Using e
-            e.Graphics.SmoothingMode = SmoothingMode.HighSpeed
-            ' Shows the committed buffer first, then the stroke in progress on top, so it is
-            ' visible before the mouse is released.
-            e.Graphics.DrawImageUnscaled(BUFFER, 0, 0)
-            If isDrawing = True Then
-                GraphicsPath1.Flatten()
-                GraphicsPath1.FillMode = FillMode.Winding
-                e.Graphics.FillPath(New SolidBrush(_BrushColor), GraphicsPath1)
-            End If
-        End Using
+        e.Graphics.SmoothingMode = SmoothingMode.HighSpeed
+        ' Shows the committed buffer first, then the stroke in progress on top, so it is
+        ' visible before the mouse is released.
+        e.Graphics.DrawImageUnscaled(BUFFER, 0, 0)
+        If isDrawing = True Then
+            GraphicsPath1.Flatten()
+            GraphicsPath1.FillMode = FillMode.Winding
+            Using strokeBrush As New SolidBrush(_BrushColor)
+                e.Graphics.FillPath(strokeBrush, GraphicsPath1)
+            End Using
+        End If
         MyBase.OnPaint(e)
     End Sub
 
@@ -201,8 +204,8 @@ Public Class CANVAS : Inherits UserControl
                         Loop Until (dx * dx) + (dy * dy) <= ((BrushSize / 2) * (BrushSize / 2))
                         Me.x = p.X + dx
                         Me.y = p.Y + dy
+                        GraphicsPath1.AddEllipse(New Rectangle(x - 1, y - 1, 2, 2))
                     Next
-                    GraphicsPath1.AddEllipse(New Rectangle(x - 1, y - 1, 2, 2))
                 Case BrushModes.Pen
                     ' CInt rounds halves to even, so a BrushSize of 5 offsets by 2 and the circle
                     ' lands half a pixel off centre.
