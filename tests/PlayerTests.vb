@@ -65,6 +65,34 @@ Public Class PlayerTests
     End Sub
 End Class
 
+' A verse whose download is still awaited, as for a reciter the archive does not hold.
+Public Class PendingTests
+
+    <Fact>
+    Public Sub RepeatPlaysTheNewVerseWhenTheOldWaitIsCancelled()
+        Dim main = Ui.Main
+        Dim file = PlayerTests.Cached("Minshawy_Mujawwad_64kbps", "001002.mp3")
+        Try
+            Ui.Run(Sub()
+                       Dim player = main.Player1
+                       player.CB_Recitors.SelectedIndex = KoranProcessor.Audio.Reciter.Minshawi - 1
+                       PlayerTests.GoTo_(main, "1:1")
+                       Call_(player, "Repeat_Click", Nothing, Nothing)
+                       Assert.True(Private_(Of Threading.Thread)(player, "thr_Pending").IsAlive)
+                       PlayerTests.GoTo_(main, "1:2")
+                       IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
+                       IO.File.WriteAllBytes(file, {1, 2, 3})
+                       WaitFor(Function() player.MPlayer.Status = MCIAudioPlayer.PlayStates.Playing)
+                       Assert.EndsWith("001002.mp3""", player.MPlayer.Url)
+                       Call_(player, "Stop_Click", Nothing, Nothing)
+                       player.CB_Recitors.SelectedIndex = 0
+                   End Sub)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+End Class
+
 ' The two servers: the app-info file (update check, contact) and the audio archive.
 Public Class ServerTests
 

@@ -27,6 +27,10 @@ Public Class SearchTests
                    box.Text = "Sa"
                    Call_(search, "TextBox_Search_KeyDown", box, New KeyEventArgs(Keys.Enter))
                    Assert.Equal(1, search.MatchBox.Items.Count)
+                   ' A keyword that is no valid pattern finds nothing.
+                   box.Text = "Sample ("
+                   Call_(search, "TextBox_Search_KeyDown", box, New KeyEventArgs(Keys.Enter))
+                   Assert.Equal(1, search.MatchBox.Items.Count)
 
                    box.Text = "Sample 97"
                    Call_(search, "TextBox_Search_KeyDown", box, New KeyEventArgs(Keys.Enter))
@@ -54,6 +58,14 @@ Public Class RecitalTests
                    Assert.Contains("Sample 112:2", recital.RecitalRTB1.Text)
                    Call_(main, "NextVerse_Click", Nothing, Nothing)
                    Assert.Contains("Sample 112:3", recital.RecitalRTB1.Text)
+                   ' A short window shrinks the verse only while a font size is left.
+                   Dim height = main.Height
+                   Try
+                       main.Height = 150
+                       Assert.Contains("Sample 112:3", recital.RecitalRTB1.Text)
+                   Finally
+                       main.Height = height
+                   End Try
                End Sub)
     End Sub
 
@@ -64,6 +76,14 @@ Public Class RecitalTests
                    main.ToolStrip_Search.PerformClick()
                    Dim search = Private_(Of SearchEnhanced)(main, "SearchEnhanced1")
                    WaitFor(Function() Not Private_(Of KoranProcessor.Text)(search, "Kuran").Loading)
+                   ' A keyword that is no valid pattern finds nothing, and an empty preview copies
+                   ' nothing.
+                   search.TextBox_Search.Text = "Sample ("
+                   Call_(search, "TextBox_KeyPress", search.TextBox_Search, New KeyPressEventArgs(ControlChars.Cr))
+                   Assert.Equal("0 found", search.Total_Findings.Text)
+                   Dim empty = Private_(Of SearchPreview())(search, "SearchPreviews")(0)
+                   empty.RTB.Text = ""
+                   Call_(empty, "CopyButton_Click", Nothing, Nothing)
                    search.TextBox_Search.Text = "Sample 97"
                    Call_(search, "TextBox_KeyPress", search.TextBox_Search, New KeyPressEventArgs(ControlChars.Cr))
                    Assert.Equal("5 found", search.Total_Findings.Text)

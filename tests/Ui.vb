@@ -7,7 +7,7 @@ Public Module Ui
     Private _Main As Form1
     ' The folder the tests and the program were built into.
     Public ReadOnly Folder As String = IO.Path.GetDirectoryName(GetType(Ui).Assembly.Location)
-    ' The window's title and view when it had started.
+    ' The window's title and view when it had started and shown its first chapter.
     Public StartTitle As String
     Public StartView As Control
 
@@ -22,7 +22,7 @@ Public Module Ui
                         IO.Directory.SetCurrentDirectory(Ui.Folder)
                         _Main = New Form1
                         _Main.Show()
-                        WaitFor(Function() Private_(Of Boolean)(_Main, "executed"))
+                        WaitFor(Function() Private_(Of Boolean)(_Main, "executed") AndAlso Not Private_(Of Boolean)(_Main.Quran1, "isUpdating"))
                         StartTitle = _Main.Text
                         StartView = _Main.Controls(0)
                     End Sub)
