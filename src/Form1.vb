@@ -127,8 +127,8 @@ Public Class Form1
         ToolStripButton_Update.Text = "🔶 " & Lang_Global("update_tab", Language)
 
         'Chapters and Ayats
-        If ComboBox_Chapters.Items.Count = 114 Then
-            For ch = 1 To 114
+        If ComboBox_Chapters.Items.Count = Chapters Then
+            For ch = 1 To Chapters
                 ComboBox_Chapters.Items(ch - 1) = ch & "  " & Kuran.NameOfChapter(ch, Language)
             Next
         End If
@@ -158,7 +158,7 @@ Public Class Form1
 
     Public Sub ComboBox_Chapters_AddContent()
         RemoveHandler ComboBox_Chapters.SelectedIndexChanged, AddressOf ComboBox_Chapters_SelectedIndexChanged
-        For i = 1 To 114
+        For i = 1 To Chapters
             Dim chapterStr As String = i & " " & Kuran.NameOfChapter(i, Language)
             ComboBox_Chapters.Items.Add(chapterStr)
         Next
@@ -282,7 +282,7 @@ Public Class Form1
 
                 ' Kuran(sura) is that chapter's verse count, so the verse must be between 1 and
                 ' the last verse.
-                If sura >= 1 AndAlso sura <= 114 AndAlso
+                If sura >= 1 AndAlso sura <= Chapters AndAlso
                         ayat >= 1 AndAlso ayat <= Kuran(sura) Then
 
                     ' UPDATE ALL STUFF
@@ -408,7 +408,7 @@ Public Class Form1
     End Sub
 
     Private Sub NextSura_Click(Sender As Object, e As EventArgs) Handles NextChapter.Click
-        If BookIndex.Chapter < 114 Then
+        If BookIndex.Chapter < Chapters Then
 
             BookIndex.Chapter = BookIndex.Chapter + 1
             BookIndex.Verse = 1
@@ -656,7 +656,7 @@ Public Class Form1
 
         Dim quran = New Dictionary(Of String, String)
 
-        For ch As Integer = 1 To 114
+        For ch As Integer = 1 To Chapters
             For v As Integer = 1 To Kuran(ch)
                 Dim cv = New ChapterVerse With {.Chapter = ch, .Verse = v}
                 Dim verse = Kuran.Verse(cv, translation, VerseMode.TextOnly)

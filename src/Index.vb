@@ -8,7 +8,7 @@ Public Class Index
     ''' <summary>
     ''' One slot per chapter; the slot index is the chapter number minus one.
     ''' </summary>
-    Dim chapButtons(113) As CustomButton
+    Dim chapButtons(Chapters - 1) As CustomButton
     Private Executed As Boolean
 
     Public Sub New()
@@ -28,7 +28,7 @@ Public Class Index
                 Dim ChapID As String = (CType(t, CustomButton)).Name
                 ' Controls also holds the Description label, so only names parsing to 1..114 are
                 ' treated as chapter buttons.
-                If IsNumeric(ChapID) AndAlso CInt(ChapID) > 0 AndAlso CInt(ChapID) <= 114 Then
+                If IsNumeric(ChapID) AndAlso CInt(ChapID) > 0 AndAlso CInt(ChapID) <= Chapters Then
                     CType(t, CustomButton).Caption = ChapID & "  " & Kuran.NameOfChapter(CInt(ChapID), Language)
                 End If
             End If
@@ -42,7 +42,7 @@ Public Class Index
         If af = False Then
             af = True
 
-            For i As Integer = 1 To 114
+            For i As Integer = 1 To Chapters
                 chapButtons(i - 1) = New CustomButton
                 Dim chapButton As CustomButton = chapButtons(i - 1)
                 Controls.Add(chapButtons(i - 1))
@@ -132,7 +132,7 @@ Public Class Index
 
         Dim xxx, yyy As Integer
 
-        For i As Integer = 1 To 114
+        For i As Integer = 1 To Chapters
 
             chapButtons(i - 1).Size = New Size(margin_x, margin_y)
             ' Nineteen buttons per column across six columns covers all 114 chapters.

@@ -308,7 +308,7 @@ Public Class Text
 
         Dim lines = Text.QStructure.Split({vbCrLf, vbLf}, StringSplitOptions.None)
 
-        For c = 1 To 114
+        For c = 1 To Globals.Chapters
 
             ' A line such as "$txt['002'] = '286/087/Madina';" yields "286/087/Madina": verse
             ' count, revelation order and place. First throws if a chapter has no line.
@@ -425,7 +425,7 @@ Public Class Text
 
         If bc.Success Then
 
-            If index < 114 Then
+            If index < Globals.Chapters Then
 
                 Dim bcn = Regex.Match(wholeBook, "\[" & index + 1 & "(.)" & 1 & "]",
                                       RegexOptions.Singleline Or RegexOptions.IgnoreCase)
@@ -436,7 +436,7 @@ Public Class Text
                     Return wholeBook.Substring(bc.Index, bcn.Index - bc.Index)
                 End If
 
-            ElseIf index = 114 Then
+            ElseIf index = Globals.Chapters Then
 
                 Return wholeBook.Substring(bc.Index, wholeBook.Length - bc.Index)
 
