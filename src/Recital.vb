@@ -3,7 +3,6 @@ Imports System.Drawing.Drawing2D
 Imports System.Threading
 Imports QuranAlone.Globals
 Imports QuranAlone.KoranProcessor
-Imports QuranAlone.JsonData
 Public Class Recital
 
     Private _TextColor As Color = Color.FromArgb(66, 51, 72)
@@ -33,7 +32,7 @@ Public Class Recital
     Private _IndexColor As Color = Color.FromKnownColor(KnownColor.DarkGray)
 
     Private _translation As KoranProcessor.Text.Translations = KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned
-    Private Property fMode As KoranProcessor.Text.Translations
+    Private Property SelectedTranslation As KoranProcessor.Text.Translations
         Get
             Return Me._translation
         End Get
@@ -182,7 +181,7 @@ Public Class Recital
             Return
         End If
 
-        Generate(fMode, index, Zoom)
+        Generate(SelectedTranslation, index, Zoom)
         ' Automove is switched off unless BookIndex is in CurrentSura and is CurrentVerse + 1 or +
         ' 2. Any other jump counts as leaving the timed sequence.
         If Not CurrentSura = BookIndex.Chapter Or (BookIndex.Verse > CurrentVerse + 2 Or BookIndex.Verse < CurrentVerse + 1) Then
@@ -235,19 +234,19 @@ Public Class Recital
                 RecitalRTB1.DeselectAll()
             Case Else
                 RecitalRTB1.RightToLeft = RightToLeft.No
-                Dim namei = "Century Gothic"
+                Dim faceFont = "Century Gothic"
                 If IsFontInstalled("Calibri") Then
-                    namei = "Calibri"
+                    faceFont = "Calibri"
                 End If
 
                 'Add the verse text
                 AyahText = Kuran.Verse(index, translation, KoranProcessor.Text.VerseMode.TextOnly)
-                Dim shmllh = index.Verse.ToString + "."
+                Dim verseNumber = index.Verse.ToString + "."
                 ' The verse number goes first and is found again by IndexOf. This holds because it
                 ' is the earliest text in the box.
-                RecitalRTB1.AppendText((If(center, vbCrLf, "")) + shmllh + " " + AyahText)
+                RecitalRTB1.AppendText((If(center, vbCrLf, "")) + verseNumber + " " + AyahText)
                 Dim bigSize As Single = 18 * zooming
-                displayFont = New Font(namei, bigSize)
+                displayFont = New Font(faceFont, bigSize)
 
                 RecitalRTB1.Select(RecitalRTB1.Text.IndexOf(AyahText), AyahText.Length)
                 RecitalRTB1.SelectionFont = displayFont
@@ -255,7 +254,7 @@ Public Class Recital
 
                 'Add the index with a smaller font just for it
                 RecitalRTB1.DeselectAll()
-                RecitalRTB1.Select(RecitalRTB1.Text.IndexOf(shmllh), shmllh.Length)
+                RecitalRTB1.Select(RecitalRTB1.Text.IndexOf(verseNumber), verseNumber.Length)
                 Dim smallSize As Single = 5 * zooming
                 ' At zoom 1 the verse is 18 pt and the verse number is 13 pt.
                 RecitalRTB1.SelectionFont = New Font(displayFont.FontFamily, bigSize - smallSize, displayFont.Style)
@@ -319,7 +318,7 @@ Public Class Recital
             Dim adjustedZoom As Single = zooming - 0.15
             _Index = index
             If Not Kuran.Loading Then
-                Generate(fMode, index, adjustedZoom)
+                Generate(SelectedTranslation, index, adjustedZoom)
             End If
             Me.Invalidate()
             Return
@@ -357,7 +356,7 @@ Public Class Recital
     Private Sub Copy_Link_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles Copy_Link.LinkClicked
         ' Copies the last verse drawn (_Index) with its index, which may differ from BookIndex.
         My.Computer.Clipboard.SetText(
-                 Kuran.Verse(_Index, fMode, KoranProcessor.Text.VerseMode.TextAndIndex))
+                 Kuran.Verse(_Index, SelectedTranslation, KoranProcessor.Text.VerseMode.TextAndIndex))
     End Sub
 
     Private Sub ZoomDecrease_LinkClicked(sender As Object, e As MouseEventArgs) Handles CustomButton1.MouseClick
@@ -414,9 +413,8 @@ Public Class Recital
     Private Function CheckedTranslations() As KoranProcessor.Text.Translations()
         Dim trans As New List(Of KoranProcessor.Text.Translations)
         For Each li As ListViewItem In listView1.Items
-            Dim x = li
-            If x.Checked = True Then
-                trans.Add(CType([Enum].Parse(GetType(KoranProcessor.Text.Translations), x.SubItems(1).Text), KoranProcessor.Text.Translations))
+            If li.Checked = True Then
+                trans.Add(CType([Enum].Parse(GetType(KoranProcessor.Text.Translations), li.SubItems(1).Text), KoranProcessor.Text.Translations))
             End If
         Next
 
@@ -441,8 +439,8 @@ Public Class Recital
     End Sub
     ''' <summary>
     ''' ItemCheck fires before the state changes. Clearing the other boxes re-enters this handler
-    ''' for each of them, but the outer call sets fMode last, so the newly checked translation is
-    ''' the one displayed.
+    ''' for each of them, but the outer call sets SelectedTranslation last, so the newly checked
+    ''' translation is the one displayed.
     ''' </summary>
     Private Sub ListView1_ItemCheck(sender As Object, e As ItemCheckEventArgs)
         If e.NewValue = CheckState.Checked Then
@@ -454,12 +452,8 @@ Public Class Recital
             Next
         End If
 
-        Dim sen = DirectCast(sender, ListView)
-        Dim ei = e
-
         ' SubItems(1) must hold the enum member name, since Enum.Parse throws on any other text.
-        Dim item1 = CType([Enum].Parse(GetType(KoranProcessor.Text.Translations), sen.Items(ei.Index).SubItems(1).Text), KoranProcessor.Text.Translations)
-        fMode = item1
+        SelectedTranslation = CType([Enum].Parse(GetType(KoranProcessor.Text.Translations), DirectCast(sender, ListView).Items(e.Index).SubItems(1).Text), KoranProcessor.Text.Translations)
         SetIndex(BookIndex)
     End Sub
 
@@ -484,7 +478,7 @@ Public Class Recital
 
         Dim arr = EnabledTranslations.OrderBy(Function(x) CInt(x)).ToList
         ' The handler is detached while the list is filled so the initial checks neither change
-        ' fMode nor redraw.
+        ' SelectedTranslation nor redraw.
         RemoveHandler listView1.ItemCheck, AddressOf ListView1_ItemCheck
         For Each item In arr
             Dim transName As String = TranslationToString(item)
@@ -569,11 +563,11 @@ Public Class Recital
 
     Private Sub MouseMove(sender As Object, e As MouseEventArgs)
         If Drag Then
-            Dim Right_Choose As Integer = Windows.Forms.Cursor.Position.X - ParentForm.Left
-            Dim Top_Choose As Integer = Windows.Forms.Cursor.Position.Y - ParentForm.Top
+            Dim formCursorX As Integer = Windows.Forms.Cursor.Position.X - ParentForm.Left
+            Dim formCursorY As Integer = Windows.Forms.Cursor.Position.Y - ParentForm.Top
 
-            Dim Left_Moving As Integer = Right_Choose - CursorX_BetweenCTRL
-            Dim Top_Moving As Integer = Top_Choose - CursorY_BetweenCTRL
+            Dim Left_Moving As Integer = formCursorX - CursorX_BetweenCTRL
+            Dim Top_Moving As Integer = formCursorY - CursorY_BetweenCTRL
 
             ' Clamps the menu panel inside the parent form's width and height.
             If Left_Moving < 0 Then Left_Moving = 0
@@ -745,7 +739,7 @@ Public Class Recital
     ''' next cycle through MoveNext.
     ''' </summary>
     Private Sub Thread_AutoMoveSleep(threadGuid As Guid)
-        Dim cur_ck = BookIndex.Chapter
+        Dim startChapter = BookIndex.Chapter
         If Invoke(Function() Not Automove.Checked) Then
             Return
         End If
@@ -754,17 +748,17 @@ Public Class Recital
             Return
         End If
         Dim rtbText As String = Invoke(Function() RecitalRTB1.Text)
-        Dim lengt = rtbText.Length
-        Dim spaces As Integer = lengt - rtbText.Replace(" ", "").Length
+        Dim textLength = rtbText.Length
+        Dim spaces As Integer = textLength - rtbText.Replace(" ", "").Length
         Dim _SleepLength As Integer
         Select Case _translation
             Case KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned, KoranProcessor.Text.Translations.Mushaf_Arabic_Signed
                 ' Delay is 154 ms per character plus 16 per space for the Arabic scripts, and 64
                 ' plus 8 for other texts. For example, 100 characters with 15 spaces in a
                 ' translation give 6520 ms.
-                _SleepLength = lengt * 154 + spaces * 16
+                _SleepLength = textLength * 154 + spaces * 16
             Case Else
-                _SleepLength = lengt * 64 + spaces * 8
+                _SleepLength = textLength * 64 + spaces * 8
         End Select
 
 
@@ -779,10 +773,9 @@ Public Class Recital
             Return
         End If
 
-        Dim cur_ck1 = BookIndex.Chapter
         ' If the chapter changed during the sleep, automove stops instead of stepping inside the
         ' new chapter.
-        If cur_ck <> cur_ck1 Then
+        If startChapter <> BookIndex.Chapter Then
             Invoke(Sub() Automove.Checked = False)
             Return
         End If
