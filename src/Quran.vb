@@ -205,26 +205,26 @@ Public Class Quran
     Private Sub AppendVerse(index As ChapterVerse, translation As KoranProcessor.Text.Translations)
         Dim currentRichTextBox = RTb_QURAN
         Dim start As Integer = currentRichTextBox.Text.Length
-        Dim IsOnlyArabic As Integer
-        Dim ContainsMany As Boolean = False
+        Dim latinCount As Integer
+        Dim singleLatin As Boolean = False
         For Each tr In CheckedTranslations()
             If tr = KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned Then Continue For
             If tr = KoranProcessor.Text.Translations.Mushaf_Arabic_Signed Then Continue For
-            If TranslationChecked(tr) Then IsOnlyArabic += 1
+            If TranslationChecked(tr) Then latinCount += 1
         Next
 
-        ' ContainsMany ends True when at most one non-Arabic translation is checked. It selects
+        ' singleLatin ends True when at most one non-Arabic translation is checked. It selects
         ' one leading space before the verse number instead of two.
-        If IsOnlyArabic > 1 Then
-            ContainsMany = False
+        If latinCount > 1 Then
+            singleLatin = False
         Else
-            ContainsMany = True
+            singleLatin = True
         End If
 
         Dim buffer As String = String.Empty
         Dim translationTXT As String = Kuran.BookMark(index, translation, ".", False)
-        Dim seperator As String = vbNewLine
-        If Merge.Checked Then seperator = ""
+        Dim separator As String = vbNewLine
+        If Merge.Checked Then separator = ""
 
         If Not [Enum].IsDefined(GetType(KoranProcessor.Text.Translations), translation) Then Throw New ArgumentOutOfRangeException("Quran.AppendVerse error.")
 
@@ -235,7 +235,7 @@ Public Class Quran
                 buffer = Kuran.Verse(index, translation, KoranProcessor.Text.VerseMode.TextOnly) & " " & translationTXT
                 If Merge.Checked Then buffer = buffer.Replace(vbNewLine, "")
                 Dim vtb As New VerseInTextBox With {.Translation = translation, .Verse = index.Verse}
-                currentRichTextBox.AppendText(seperator)
+                currentRichTextBox.AppendText(separator)
                 start = currentRichTextBox.Text.Length
                 Dim startIndexArabic As Integer = start
                 arabicDictSerials.Add(index.Verse, startIndexArabic)
@@ -291,7 +291,7 @@ Public Class Quran
                 If Merge.Checked Then buffer = buffer.Replace(vbNewLine, "")
                 Dim faceFont As String = If(IsFontInstalled("Calibri Light"), "Calibri Light", "Century Gothic")
                 Dim vtb As New VerseInTextBox With {.Translation = translation, .Verse = index.Verse}
-                currentRichTextBox.AppendText(seperator)
+                currentRichTextBox.AppendText(separator)
                 start = currentRichTextBox.Text.Length
                 ' In merged mode only one translation is shown, so the number prefix below is
                 ' always appended and the +1 leaves out its leading space.
@@ -304,7 +304,7 @@ Public Class Quran
                     latinicDictSerials.Add(index.Verse, start)
                     Dim startIndexLatinic As Integer = currentRichTextBox.Text.Length
                     Dim buffer2 As String
-                    If ContainsMany Then
+                    If singleLatin Then
                         buffer2 = String.Format(" {0} ", index.Verse.ToString())
                     Else
                         buffer2 = String.Format("  {0} ", index.Verse.ToString())
@@ -392,17 +392,17 @@ Public Class Quran
             l.Items(index).Checked = False
         End If
     End Sub
-    Private al As Boolean
+    Private inItemCheck As Boolean
     ''' <summary>
     ''' ItemCheck fires before the item's state changes, so the new state is applied at once. That
     ''' lets TranslationChecked and CheckedItems below see it. Setting Checked raises ItemCheck
-    ''' again, and the al flag turns those nested calls away.
+    ''' again, and the inItemCheck flag turns those nested calls away.
     ''' </summary>
     Private Sub ListView1_ItemCheck(ByVal sender As Object, ByVal e As ItemCheckEventArgs)
-        If al = True Then Exit Sub
-        al = True
+        If inItemCheck = True Then Exit Sub
+        inItemCheck = True
         With CType(sender, ListView)
-            With CType(e, ItemCheckEventArgs)
+            With e
 
                 If .NewValue = CheckState.Checked Then SetItemChecked(CType(sender, ListView), .Index, True) Else SetItemChecked(CType(sender, ListView), .Index, False)
 
@@ -413,13 +413,13 @@ Public Class Quran
                     If TranslationChecked(KoranProcessor.Text.Translations.Mushaf_Arabic_Signed) Then
                         ' TranslationChecked has just found this item, so FirstOrDefault cannot
                         ' return Nothing here.
-                        Dim preseletedItemIndex = CType(sender, ListView).Items.Cast(Of ListViewItem).FirstOrDefault(Function(t) t.SubItems(1).Text = KoranProcessor.Text.Translations.Mushaf_Arabic_Signed.ToString()).Index
-                        SetItemChecked(CType(sender, ListView), preseletedItemIndex, False)
+                        Dim preselectedItemIndex = CType(sender, ListView).Items.Cast(Of ListViewItem).FirstOrDefault(Function(t) t.SubItems(1).Text = KoranProcessor.Text.Translations.Mushaf_Arabic_Signed.ToString()).Index
+                        SetItemChecked(CType(sender, ListView), preselectedItemIndex, False)
                     End If
 
                 ElseIf keyNew = KoranProcessor.Text.Translations.Mushaf_Arabic_Signed AndAlso TranslationChecked(KoranProcessor.Text.Translations.Mushaf_Arabic_Signed) AndAlso TranslationChecked(KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned) Then
-                    Dim preseletedItemIndex = CType(sender, ListView).Items.Cast(Of ListViewItem).FirstOrDefault(Function(t) t.SubItems(1).Text = KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned.ToString()).Index
-                    SetItemChecked(CType(sender, ListView), preseletedItemIndex, False)
+                    Dim preselectedItemIndex = CType(sender, ListView).Items.Cast(Of ListViewItem).FirstOrDefault(Function(t) t.SubItems(1).Text = KoranProcessor.Text.Translations.Mushaf_Arabic_Unsigned.ToString()).Index
+                    SetItemChecked(CType(sender, ListView), preselectedItemIndex, False)
                 End If
 
 
@@ -435,7 +435,7 @@ Public Class Quran
                 SetIndex(currentSura)
             End With
         End With
-        al = False
+        inItemCheck = False
     End Sub
     Private Sub MenuHide_Click(Sender As Object, e As EventArgs) Handles Me.Click
         Menu(False)
@@ -495,8 +495,7 @@ Public Class Quran
     Private WithEvents listView1 As New ListView
     Public Sub PopulateListView()
         ' Set properties
-        Dim l As ListView = listView1
-        With l
+        With listView1
             .View = View.Details
             .FullRowSelect = True
             .GridLines = True
@@ -511,8 +510,7 @@ Public Class Quran
             .Columns.Add("Author", 110)
             .Columns.Add("Language", 90)
 
-            Dim enabledTranslationsIndexed = EnabledTranslations
-            Dim sortedTranslations As List(Of KoranProcessor.Text.Translations) = enabledTranslationsIndexed.OrderBy(Function(x) CInt(x)).ToList
+            Dim sortedTranslations As List(Of KoranProcessor.Text.Translations) = EnabledTranslations.OrderBy(Function(x) CInt(x)).ToList
 
             ' Detached while filling so the default check below doesn't trigger a reload. The
             ' handler is wired only here.
@@ -530,10 +528,10 @@ Public Class Quran
                 li.SubItems.Add(author)
                 .Items.Add(li)
             Next
-            If l.Items.Count <> 0 Then
+            If .Items.Count <> 0 Then
                 ' Requires Mushaf_Albanian_Sherif_Ahmeti among EnabledTranslations whenever the
                 ' list has items. Otherwise FirstOrDefault returns Nothing.
-                l.Items.Cast(Of ListViewItem).FirstOrDefault(Function(t) t.SubItems(1).Text = KoranProcessor.Text.Translations.Mushaf_Albanian_Sherif_Ahmeti.ToString()).Checked = True
+                .Items.Cast(Of ListViewItem).FirstOrDefault(Function(t) t.SubItems(1).Text = KoranProcessor.Text.Translations.Mushaf_Albanian_Sherif_Ahmeti.ToString()).Checked = True
             End If
             AddHandler .ItemCheck, AddressOf ListView1_ItemCheck
 
