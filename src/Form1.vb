@@ -60,7 +60,7 @@ Public Class Form1
 
         ComboBox_Chapters_AddContent()
         For Each s As String In AppLanguages
-            ToolStrip_Options.DropDownItems.Add(s, LanguageFlag(s), AddressOf ToolStripComboBox1_SelectedIndexChanged)
+            ToolStrip_Options.DropDownItems.Add(s, LanguageFlag(s), AddressOf LanguageMenuItem_Click)
         Next s
 
         Kuran.Install()
@@ -383,7 +383,7 @@ Public Class Form1
         Quran1.Scroll(BookIndex.Verse)
     End Sub
 
-    Private Sub Player1_AutoPlaying(sender As Object, e As EventArgs) Handles Player1.MediaEnded
+    Private Sub Player1_MediaEnded(sender As Object, e As EventArgs) Handles Player1.MediaEnded
         NextVerse_Click(Nothing, Nothing)
     End Sub
 
@@ -505,10 +505,10 @@ Public Class Form1
         ComboBox_Chapters.DisplayText = Kuran.NameOfChapter(BookIndex.Chapter, Language)
     End Sub
 
-    Private Sub CreditsStripMenuItem_Contact_Click(sender As Object, e As EventArgs) Handles CreditsToolStripMenuItem.Click
+    Private Sub CreditsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CreditsToolStripMenuItem.Click
 
         ' "[&]" in the localized text marks where line breaks go.
-        MsgBox($"{Lang_Global("credits_tab_content", Language)}".Replace("[&]", vbNewLine), MsgBoxStyle.Information, Lang_Global("credits_tab", Language))
+        MsgBox(Lang_Global("credits_tab_content", Language).Replace("[&]", vbNewLine), MsgBoxStyle.Information, Lang_Global("credits_tab", Language))
     End Sub
 
     Private Sub TanzilnetToolStripMenuItem_Tanzil_Click(sender As Object, e As EventArgs)
@@ -558,7 +558,7 @@ Public Class Form1
         __ABJADIYAH.Show()
     End Sub
 
-    Private Sub ToolStripComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub LanguageMenuItem_Click(sender As Object, e As EventArgs)
         ' The menu item text is the language name added in Me_Shown, so it is used directly as the
         ' language key.
         Language = CType(sender, ToolStripItem).Text
@@ -723,7 +723,7 @@ Public Class Form1
         Return False
     End Function
 
-    Private Async Sub ContactToolStripMenuItem_Contact_Click(sender As Object, e As EventArgs) Handles ToolStrip_Contact.Click
+    Private Async Sub ToolStrip_Contact_Click(sender As Object, e As EventArgs) Handles ToolStrip_Contact.Click
         ' ToolStrip_Contact is a ToolStripMenuItem, and its text is used as the dialog title.
         Dim t As String = CType(sender, ToolStripMenuItem).Text
 
@@ -747,7 +747,7 @@ Public Class Form1
     End Sub
 
     Private Async Sub ToolStripButton_Update_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Update.Click
-        Dim t As String = $"{Lang_Global("update_tab", Language)}"
+        Dim t As String = Lang_Global("update_tab", Language)
 
         Try
             Dim buff As String
@@ -782,7 +782,7 @@ Public Class Form1
                     End Try
                 End If
                 ' The message is shown whether or not the redirect link was opened.
-                MsgBox($"{sMsg}", MsgBoxStyle.Information, t)
+                MsgBox(sMsg, MsgBoxStyle.Information, t)
             End Using
         Catch ex As Exception
             MsgBox("Error.", MsgBoxStyle.Critical, t)

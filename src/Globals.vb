@@ -78,17 +78,17 @@ Public Module Globals
         Dim languages As String() = languagesString.Split(",")
         _AppLanguages.AddRange(languages.ToArray())
         Try
-            Dim selectdLanguage = GetPropertyFromBuffer("default", data)
-            If _AppLanguages.Contains(selectdLanguage) Then
-                _Language = selectdLanguage
+            Dim selectedLanguage = GetPropertyFromBuffer("default", data)
+            If _AppLanguages.Contains(selectedLanguage) Then
+                _Language = selectedLanguage
             Else
-                Throw New ArgumentException($"{selectdLanguage} is not configured correctly.")
+                Throw New ArgumentException($"{selectedLanguage} is not configured correctly.")
             End If
         Catch ex As Exception
             _Language = _AppLanguages(0)
         End Try
     End Sub
-    Public Function LanguageFlag(language As [String]) As Bitmap
+    Public Function LanguageFlag(language As String) As Bitmap
         Return Image.FromFile($"{DATA_CONFIG_PATH}data/{language}/{language}.png")
     End Function
     Private Data As Dictionary(Of String, String) = New Dictionary(Of String, String)
