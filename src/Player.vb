@@ -15,7 +15,7 @@ Partial Public Class Player
     Private ReadOnly folder As String = "Quran Alone"
     Private ReadOnly fullpath As String = temp & "\" & folder
 
-    Private _Rename As Audio.Reciter = Audio.Reciter.Ghamadi
+    Private _Reciter As Audio.Reciter = Audio.Reciter.Ghamadi
     Private _AutoPlay As Boolean = False
     Private _Repeat As Boolean
     Private _Index As New ChapterVerse(1, 1)
@@ -84,7 +84,7 @@ Partial Public Class Player
                 IO.Directory.CreateDirectory(fullpath)
             End If
 
-            Dim reciterDir As String = Audio.ReciterDirectory(_Rename)
+            Dim reciterDir As String = Audio.ReciterDirectory(_Reciter)
             If Not IO.Directory.Exists(fullpath & "\" & reciterDir) Then
                 IO.Directory.CreateDirectory(fullpath & "\" & reciterDir)
             End If
@@ -124,8 +124,8 @@ Partial Public Class Player
     End Sub
 
     Private Function FullPathToFile() As String
-        Dim reciterDir As String = Audio.ReciterDirectory(_Rename)
-        Return fullpath & "\" & reciterDir & "\" & Audio.FileName(_Index.Chapter, _Index.Verse, _Rename)
+        Dim reciterDir As String = Audio.ReciterDirectory(_Reciter)
+        Return fullpath & "\" & reciterDir & "\" & Audio.FileName(_Index.Chapter, _Index.Verse, _Reciter)
     End Function
 
     Private Function FileExists() As Boolean
@@ -156,7 +156,7 @@ Partial Public Class Player
 
     Public ReadOnly Property Reciter As Audio.Reciter
         Get
-            Return _Rename
+            Return _Reciter
         End Get
     End Property
 
@@ -191,7 +191,7 @@ Partial Public Class Player
                 ' Color.FromArgb throws when a component falls outside 0 to 255, for example when
                 ' both source values are 255: 255 + 30 = 285. Red is used then.
                 DISABLED_COLOR = Color.FromArgb(MathAverage(BackColor.R, CInt(ForeColor.B)) - 30,
-                     MathAverage(BackColor.R, CInt(ForeColor.B)) + 05, MathAverage(BackColor.R, CInt(ForeColor.B)) + 30)
+                     MathAverage(BackColor.R, CInt(ForeColor.B)) + 5, MathAverage(BackColor.R, CInt(ForeColor.B)) + 30)
             Catch ex As Exception
                 DISABLED_COLOR = Color.Red
             End Try
@@ -211,7 +211,7 @@ Partial Public Class Player
 
     Private ReadOnly Property Audio_URL As String
         Get
-            Return Audio.AudioURL(_Index.Chapter, _Index.Verse, _Rename)
+            Return Audio.AudioURL(_Index.Chapter, _Index.Verse, _Reciter)
         End Get
     End Property
 
@@ -246,7 +246,7 @@ Partial Public Class Player
 
         ' Item positions map to enum values minus one, which holds only while Audio.Reciter runs
         ' from 1 with no gaps.
-        CB_Recitors.SelectedIndex = CInt(_Rename - 1)
+        CB_Recitors.SelectedIndex = CInt(_Reciter - 1)
 
         AddHandler CB_Recitors.SelectedIndexChanged, AddressOf cb_Recitors_SelectedIndexChanged
 
@@ -254,8 +254,8 @@ Partial Public Class Player
 
     Private Sub cb_Recitors_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-        _Rename = CType(CB_Recitors.SelectedIndex + 1, Audio.Reciter)
-        CB_Recitors.DisplayText = _Audio.ReciterName(CInt(_Rename), Globals.Language)
+        _Reciter = CType(CB_Recitors.SelectedIndex + 1, Audio.Reciter)
+        CB_Recitors.DisplayText = _Audio.ReciterName(CInt(_Reciter), Globals.Language)
 
         ' The pending download targets the old reciter's file, so it is cancelled.
         thr_CancellationPending = True
@@ -468,7 +468,7 @@ Partial Public Class Player
         ' The border lines run only from the combo box's right edge to the control's right
         ' edge.
         e.Graphics.DrawLine(_borderColor, CB_Recitors.Right, 0, ClientRectangle.Width - 1, 0)
-        e.Graphics.DrawLine(_borderColor, CB_Recitors.Right, ClientRectangle.Height - 1, ClientRectangle.Width - 1, ClientRectangle.Height - 01)
+        e.Graphics.DrawLine(_borderColor, CB_Recitors.Right, ClientRectangle.Height - 1, ClientRectangle.Width - 1, ClientRectangle.Height - 1)
     End Sub
 
     Private Sub KuranPlayer_BackColorChanged(sender As Object, e As EventArgs) Handles MyBase.BackColorChanged
@@ -493,7 +493,7 @@ Partial Public Class Player
 #End Region
 
     Public Sub SetLanguage()
-        CB_Recitors.DisplayText = _Audio.ReciterName(CInt(_Rename), Globals.Language)
+        CB_Recitors.DisplayText = _Audio.ReciterName(CInt(_Reciter), Globals.Language)
         ' The list is rebuilt so the names appear in the current language.
         Populate_ComboBoxRecitors()
     End Sub
@@ -577,7 +577,7 @@ Partial Public Class Player
     End Function
 
     'DO NOT DELETE
-    Private Sub TraceBar1_ValueChanged(ByVal value As Integer) Handles TrackBar1.ValueChanged
+    Private Sub TrackBar1_ValueChanged(ByVal value As Integer) Handles TrackBar1.ValueChanged
         MPlayer.Volume = value
     End Sub
 
@@ -588,7 +588,7 @@ Partial Public Class Player
     ''' </summary>
     ''' <param name="amount">file length in bytes as a decimal</param>
     ''' <param name="sfx">if TRUE, pads the number to three digits</param>
-    Public Function XSupplyFileSize(ByVal amount As Decimal,
+    Public Function FormatFileSize(ByVal amount As Decimal,
                                   Optional ByVal sfx As Boolean = False) As String
 
         Dim suffixes() As String = {"Bytes", "KB", "MB", "GB", "TB", "PB"}
