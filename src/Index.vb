@@ -34,13 +34,13 @@ Public Class Index
             End If
         Next
     End Sub
-    Dim af As Boolean
+    Dim initiated As Boolean
     Public Sub Initiate()
 
 
         ' Buttons are built only once; a second call would otherwise add 114 more controls.
-        If af = False Then
-            af = True
+        If initiated = False Then
+            initiated = True
 
             For i As Integer = 1 To Chapters
                 chapButtons(i - 1) = New CustomButton
@@ -119,30 +119,30 @@ Public Class Index
     End Sub
     Private Sub Relocate()
 
-        Dim margin_x, margin_y, horizontal, vertical As Integer
-        margin_x = 110
-        margin_y = 20
+        Dim buttonWidth, buttonHeight, horizontal, vertical As Integer
+        buttonWidth = 110
+        buttonHeight = 20
 
 
         ' The gap between six 110-wide columns after a 50-pixel outer margin; a width of 800 gives
         ' (800 - 710) \ 5 = 18.
-        horizontal = (ClientSize.Width - (50 + 6 * margin_x)) \ ((6 - 1))
+        horizontal = (ClientSize.Width - (50 + 6 * buttonWidth)) \ ((6 - 1))
         ' The gap between nineteen 20-high rows; a height of 520 gives (520 - 430) \ 18 = 5.
-        vertical = (ClientSize.Height - (50 + 19 * margin_y)) \ ((19 - 1))
+        vertical = (ClientSize.Height - (50 + 19 * buttonHeight)) \ ((19 - 1))
 
-        Dim xxx, yyy As Integer
+        Dim buttonX, buttonY As Integer
 
         For i As Integer = 1 To Chapters
 
-            chapButtons(i - 1).Size = New Size(margin_x, margin_y)
+            chapButtons(i - 1).Size = New Size(buttonWidth, buttonHeight)
             ' Nineteen buttons per column across six columns covers all 114 chapters.
-            If i <= 19 Then xxx = 25 : yyy = 25 + (i - 1) * margin_y + vertical * ((i - 1))
-            If i > 19 And i <= 38 Then xxx = 25 + margin_x * 1 + horizontal * 1 : yyy = 25 + (i - 1 - 19) * margin_y + vertical * ((i - 1 - 19))
-            If i > 38 And i <= 57 Then xxx = 25 + margin_x * 2 + horizontal * 2 : yyy = 25 + (i - 1 - 38) * margin_y + vertical * ((i - 1 - 38))
-            If i > 57 And i <= 76 Then xxx = 25 + margin_x * 3 + horizontal * 3 : yyy = 25 + (i - 1 - 57) * margin_y + vertical * ((i - 1 - 57))
-            If i > 76 And i <= 95 Then xxx = 25 + margin_x * 4 + horizontal * 4 : yyy = 25 + (i - 1 - 76) * margin_y + vertical * ((i - 1 - 76))
-            If i > 95 And i <= 114 Then xxx = 25 + margin_x * 5 + horizontal * 5 : yyy = 25 + (i - 1 - 95) * margin_y + vertical * ((i - 1 - 95))
-            chapButtons(i - 1).Location = New Point(xxx, yyy)
+            If i <= 19 Then buttonX = 25 : buttonY = 25 + (i - 1) * buttonHeight + vertical * ((i - 1))
+            If i > 19 And i <= 38 Then buttonX = 25 + buttonWidth * 1 + horizontal * 1 : buttonY = 25 + (i - 1 - 19) * buttonHeight + vertical * ((i - 1 - 19))
+            If i > 38 And i <= 57 Then buttonX = 25 + buttonWidth * 2 + horizontal * 2 : buttonY = 25 + (i - 1 - 38) * buttonHeight + vertical * ((i - 1 - 38))
+            If i > 57 And i <= 76 Then buttonX = 25 + buttonWidth * 3 + horizontal * 3 : buttonY = 25 + (i - 1 - 57) * buttonHeight + vertical * ((i - 1 - 57))
+            If i > 76 And i <= 95 Then buttonX = 25 + buttonWidth * 4 + horizontal * 4 : buttonY = 25 + (i - 1 - 76) * buttonHeight + vertical * ((i - 1 - 76))
+            If i > 95 And i <= 114 Then buttonX = 25 + buttonWidth * 5 + horizontal * 5 : buttonY = 25 + (i - 1 - 95) * buttonHeight + vertical * ((i - 1 - 95))
+            chapButtons(i - 1).Location = New Point(buttonX, buttonY)
             chapButtons(i - 1).Show()
         Next
 
