@@ -55,11 +55,11 @@ Public Class SearchEnhanced
                 .Value = s
             })
         Next
-        Dim b As KoranProcessor.Text.Translations = KoranProcessor.Text.Translations.Mushaf_English_Transliteration
-        CB1.SelectedIndex = CB1.Items.Cast(Of ComboBoxItem).ToList().FindIndex(Function(item) item.Key = KoranProcessor.Text.TranslationToString(b))
+        Dim defaultTranslation As KoranProcessor.Text.Translations = KoranProcessor.Text.Translations.Mushaf_English_Transliteration
+        CB1.SelectedIndex = CB1.Items.Cast(Of ComboBoxItem).ToList().FindIndex(Function(item) item.Key = KoranProcessor.Text.TranslationToString(defaultTranslation))
         ' The localized entry must hold at least two "|"-separated parts, and the second is shown
         ' first: "A|B" displays as "B - A".
-        Dim combinations() As String = Lang_Global(KoranProcessor.Text.TranslationToString(b).ToLower, Language).Split("|")
+        Dim combinations() As String = Lang_Global(KoranProcessor.Text.TranslationToString(defaultTranslation).ToLower, Language).Split("|")
         CB1.DisplayText = String.Format("{1} - {0}", combinations(0), combinations(1))
         AddHandler CB1.SelectedIndexChanged, AddressOf CB1_SelectedIndexChanged
     End Sub
@@ -169,9 +169,9 @@ Public Class SearchEnhanced
     End Function
 
     Private Sub StartSearch()
-        Dim SearchNode As String = KoranProcessor.Text.DeleteChars(Kuran.Book(Mode), If(toIgnore, ignoreChars, {}))
+        Dim bookText As String = KoranProcessor.Text.DeleteChars(Kuran.Book(Mode), If(toIgnore, ignoreChars, {}))
         If Search_Text.Length >= MIN_SEARCH_LEN Then
-            Dim index As Integer = FindOnce(startFrom, SearchNode, Search_Text, SearchNamespace.Direction.Down, System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Multiline)
+            Dim index As Integer = FindOnce(startFrom, bookText, Search_Text, SearchNamespace.Direction.Down, System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Multiline)
             SetNewFinding(index, ignoreChars)
 
             ' The total is counted once per edit of the keyword, and TextChanged sets this flag
@@ -232,12 +232,12 @@ Public Class SearchEnhanced
     End Class
 
     Private Sub CB1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CB1.SelectedIndexChanged
-        Dim combinations As ComboBoxItem = TryCast(CB1.SelectedItem, ComboBoxItem)
-        If combinations IsNot Nothing Then
+        Dim selected As ComboBoxItem = TryCast(CB1.SelectedItem, ComboBoxItem)
+        If selected IsNot Nothing Then
             ' Key must be an exact member name of Translations, or Enum.Parse throws.
-            Mode = CType([Enum].Parse(GetType(KoranProcessor.Text.Translations), combinations.Key), KoranProcessor.Text.Translations)
-            Dim d() As String = Lang_Global(combinations.Key.ToLower, Language).Split("|")
-            CB1.DisplayText = String.Format("{1} - {0}", d((0)), d((1)))
+            Mode = CType([Enum].Parse(GetType(KoranProcessor.Text.Translations), selected.Key), KoranProcessor.Text.Translations)
+            Dim d() As String = Lang_Global(selected.Key.ToLower, Language).Split("|")
+            CB1.DisplayText = String.Format("{1} - {0}", d(0), d(1))
         End If
     End Sub
 
@@ -254,11 +254,11 @@ Public Class SearchEnhanced
         Const fixed_height As Integer = 160
         ' With a client height of 1025: (1025 - 160) / 2 = 432.5, which CInt rounds to 432. The
         ' second preview starts at y = 592.
-        Dim z_height As Integer = CInt(((Me.ClientSize.Height - fixed_height) / 2))
+        Dim previewHeight As Integer = CInt(((Me.ClientSize.Height - fixed_height) / 2))
         For i As Integer = 1 To ITEMS
-            SearchPreviews(i - 1).Height = z_height
+            SearchPreviews(i - 1).Height = previewHeight
             SearchPreviews(i - 1).Width = Width
-            SearchPreviews(i - 1).Location = New Point(0, fixed_height + z_height * (i - 1))
+            SearchPreviews(i - 1).Location = New Point(0, fixed_height + previewHeight * (i - 1))
         Next
     End Sub
 
@@ -267,8 +267,7 @@ Public Class SearchEnhanced
     End Sub
 
     Private Sub UpdateTotalCases()
-        Dim total As Integer = _TotalCases
-        Total_Findings.Text = Lang_Global("search_count", Language).Replace("[X]", total.ToString)
+        Total_Findings.Text = Lang_Global("search_count", Language).Replace("[X]", _TotalCases.ToString)
         Total_Findings.Left = TextBox_Search.Right - Total_Findings.Width
     End Sub
 
