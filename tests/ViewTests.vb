@@ -86,7 +86,7 @@ Public Class ViewTests
         Dim chapter9 = Kuran.Chapter(9, english)
         Assert.StartsWith("[9:1] Sample 9:1", chapter9)
         Assert.Equal(129, Regex.Matches(chapter9, "\[9:\d+\]").Count)
-        Assert.Equal("Sample 2:1", Kuran.Verse2(New ChapterVerse(2, 1), english, Text.VerseMode.TextOnly))
+        Assert.Equal("Sample 2:1", Kuran.VerseFromBook(New ChapterVerse(2, 1), english, Text.VerseMode.TextOnly))
         Dim verses = Kuran.DictTrVerse(english)
         Dim kept = verses("[1:1]")
         Try

@@ -54,7 +54,7 @@ Public Class Text
     Public DictTrVerse As Dictionary(Of Translations, Dictionary(Of String, String))
 
     '//Private Attributes
-    Private QuranStructure1 As QuranStrucure
+    Private QuranStructure1 As QuranStructure
 
     '//Loading control.
     Private _Loading As Boolean = True
@@ -302,7 +302,7 @@ Public Class Text
 
     Public Sub InitializeQuranStructure()
 
-        QuranStructure1 = New QuranStrucure
+        QuranStructure1 = New QuranStructure
 
         QuranStructure1.Data = New Dictionary(Of Integer, String)
 
@@ -355,7 +355,7 @@ Public Class Text
         Return CInt(QuranStructure1.Data(chapter).Split("/"c)(1))
     End Function
 
-    Private Structure QuranStrucure
+    Private Structure QuranStructure
         Public Data As Dictionary(Of Integer, String)
     End Structure
 
@@ -471,7 +471,7 @@ Public Class Text
 
     End Function
 
-    Public Function Verse2(index As Globals.ChapterVerse, translation As Text.Translations, Optional mode As VerseMode = VerseMode.TextAndIndex) As String
+    Public Function VerseFromBook(index As Globals.ChapterVerse, translation As Text.Translations, Optional mode As VerseMode = VerseMode.TextAndIndex) As String
 
         Dim ch = Chapter(index.Chapter, translation)
 
@@ -513,9 +513,7 @@ Public Class Text
 
     Private Function Clean(buffer As String, index As Globals.ChapterVerse, translation As Text.Translations, Optional mode As VerseMode = VerseMode.TextAndIndex) As String
 
-        Dim cleaning = ""
-
-        cleaning = buffer
+        Dim cleaning = buffer
 
         ' CR and LF are removed separately, so the vbCrLf line joins are already gone before the
         ' vbCrLf Replace runs.
