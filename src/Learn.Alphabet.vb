@@ -47,7 +47,7 @@ Partial Public Class Learn
 
 #End Region
 
-    Private gpp As New GraphicsPath
+    Private letterPath As New GraphicsPath
 
     Public Sub New()
 
@@ -233,8 +233,8 @@ Partial Public Class Learn
 
                 ' The previous guide path is reset before being replaced by the one built from the
                 ' begin, medial and final forms.
-                gpp.Reset()
-                gpp = DrawSchemes(letterbegin, lettermedi, letterfina)
+                letterPath.Reset()
+                letterPath = DrawSchemes(letterbegin, lettermedi, letterfina)
 
                 Exit For
             End If

@@ -6,9 +6,10 @@ Partial Public Class Learn
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Draws a checkerboard of 20-pixel squares, then gpp on top. Odd columns start at y 0 and even
-    ''' ones at -20, each stepping 40 down, so squares alternate. For example, column 0 fills y -20,
-    ''' 20, 60 and column 1 fills 0, 40, 80. row holds the x offset of the current column.
+    ''' Draws a checkerboard of 20-pixel squares, then letterPath on top. Odd columns start at y 0
+    ''' and even ones at -20, each stepping 40 down, so squares alternate. For example, column 0
+    ''' fills y -20, 20, 60 and column 1 fills 0, 40, 80. columnLeft holds the x offset of the
+    ''' current column.
     ''' </summary>
     Private Sub Panel1_Paint(sender As Object, e As PaintEventArgs) Handles Panel1.Paint
         Using gridBrush As New SolidBrush(Color.FromArgb(50, Color.FromKnownColor(KnownColor.ActiveCaption))), letterBrush As New SolidBrush(Color.FromArgb(170, Color.FromKnownColor(KnownColor.DodgerBlue)))
@@ -16,19 +17,19 @@ Partial Public Class Learn
 
                 Dim rectH As Integer = 20
                 Dim Ystart As Integer
-                Dim column As Integer = 0, row As Integer = 0
+                Dim column As Integer = 0, columnLeft As Integer = 0
                 Do
                     Ystart = If(column Mod 2 > 0, 0, -rectH)
                     Do
-                        gp.AddRectangle(New Rectangle(row, Ystart, rectH, rectH))
+                        gp.AddRectangle(New Rectangle(columnLeft, Ystart, rectH, rectH))
                         Ystart += rectH + rectH
                     Loop While Ystart < Me.Panel1.Height
                     column += 1
-                    row += rectH
-                Loop While row < Me.Panel1.Width
+                    columnLeft += rectH
+                Loop While columnLeft < Me.Panel1.Width
                 e.Graphics.Clear(Panel1.BackColor)
                 e.Graphics.FillPath(gridBrush, gp)
-                e.Graphics.FillPath(letterBrush, gpp)
+                e.Graphics.FillPath(letterBrush, letterPath)
             End Using
         End Using
     End Sub
@@ -230,9 +231,9 @@ Partial Public Class Learn
         Else
             ' Takes the second pipe-separated field and shows each slash as a comma. For example,
             ' "x|ba/bi" shows as "BA, BI".
-            Dim PNG As String = GetInfoFromAlphabet(LastLetterSelected, Script.TRANSLITERATION).Split("|")(1).Replace("/", ", ")
+            Dim pronunciation As String = GetInfoFromAlphabet(LastLetterSelected, Script.TRANSLITERATION).Split("|")(1).Replace("/", ", ")
 
-            Label_Prononciation.Text = PNG.ToUpper
+            Label_Prononciation.Text = pronunciation.ToUpper
         End If
     End Sub
 
