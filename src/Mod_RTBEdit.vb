@@ -2,7 +2,6 @@ Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
 Imports System.Drawing
 
-'RICHTEXTBOX (CONCLUDED)
 Public Class Mod_RTBEdit
     Inherits RichTextBox
 
@@ -44,7 +43,6 @@ Public Class Mod_RTBEdit
 
 #Region "Methods"
 
-    ' <-- NEW CODE for scrolling
     Public Enum ScrollDirection
         ''' <summary>
         ''' Numbering starts at 1, so a default zero value matches neither case and VScroll_RTB then
@@ -96,7 +94,6 @@ Public Class Mod_RTBEdit
             SendMessage(Me.Handle, WM_VSCROLL, SB_PAGEDOWN, IntPtr.Zero)
         End If
     End Sub
-    ' <--
 
     Private Sub ChangeControlRedrawing()
         Dim ditchEvents As IntPtr = IntPtr.Zero
@@ -160,6 +157,5 @@ Public Class Mod_RTBEdit
         lngResult = SendMessage(EditControl.Handle, EM_GETFIRSTVISIBLELINE, IntPtr.Zero, IntPtr.Zero).ToInt32
         Return lngResult
     End Function
-    ' END OF <-- NEW CODE for scrolling
 #End Region
 End Class

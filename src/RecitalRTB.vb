@@ -74,7 +74,6 @@ Public Class RecitalRTB
 
     End Property
 
-    ' <-- NEW CODE for scrolling
     Public Enum ScrollDirection
         ''' <summary>
         ''' Numbering starts at 1, so a default zero value matches neither case and VScroll_RTB then
@@ -126,7 +125,6 @@ Public Class RecitalRTB
             SendMessage(Me.Handle, WM_VSCROLL, SB_PAGEDOWN, IntPtr.Zero)
         End If
     End Sub
-    ' <--
 
     Private Sub ChangeControlRedrawing()
         Dim ditchEvents As IntPtr = IntPtr.Zero
@@ -207,7 +205,6 @@ Public Class RecitalRTB
                                 New IntPtr(0)).ToInt32
         Return lngResult
     End Function
-    ' END OF <-- NEW CODE for scrolling
 #End Region
 
 End Class
