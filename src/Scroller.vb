@@ -43,14 +43,14 @@ Public Class Scroller
             Return New Rectangle(0, Me.UpperHeight, Me.ClientSize.Width, Me.DContainerHeight)
         End Get
     End Property
-    Public Function CalculateRectangleFromValue(ByVal __value As Integer) As Rectangle
+    Public Function CalculateRectangleFromValue(ByVal value As Integer) As Rectangle
         Try
             ' Example: Minimum 0, Maximum 100, value 50, DContainerHeight 160, ThumbHeight 16
             ' gives scrollableHeight 144, percentage 0.5 and a top of 20 + 72 = 92.
             Dim scrollableHeight As Integer = Me.DContainerHeight - Me.ThumbHeight
             ' With Minimum equal to Maximum this divides zero by zero, and CInt of the result
             ' throws, so the Catch returns a fixed rectangle just below the upper arrow.
-            Dim percentage As Double = (__value - Me.Minimum) / (Me.Maximum - Me.Minimum)
+            Dim percentage As Double = (value - Me.Minimum) / (Me.Maximum - Me.Minimum)
             Dim thumbYPosition As Integer = CInt(Me.UpperHeight + (percentage * scrollableHeight))
             Return New Rectangle(0, thumbYPosition, (Me.ClientSize.Width), ThumbHeight)
         Catch ex As Exception
@@ -70,14 +70,14 @@ Public Class Scroller
         Return r
     End Function
 
-    Private Function CalculateThumbHeight(ByVal __dContainerHeight As Integer, ByVal __maximum As Integer, ByVal __minimum As Integer, ByVal __largeChange As Integer) As Integer
+    Private Function CalculateThumbHeight(ByVal containerHeight As Integer, ByVal maximum As Integer, ByVal minimum As Integer, ByVal largeChange As Integer) As Integer
         ' Guards the division; a zero denominator leaves the thumb filling the whole track.
-        If (__maximum - __minimum + __largeChange = 0) Then
-            Return __dContainerHeight
+        If (maximum - minimum + largeChange = 0) Then
+            Return containerHeight
         End If
         ' The thumb takes the visible share of the whole range. Example: range 100, LargeChange
         ' 10, container 160 gives 10 / 110 * 160, about 15 pixels.
-        Dim result As Integer = CInt((__largeChange / (__maximum - __minimum + __largeChange)) * __dContainerHeight)
+        Dim result As Integer = CInt((largeChange / (maximum - minimum + largeChange)) * containerHeight)
         If result < 10 Then result = 10
         Return result
     End Function

@@ -48,13 +48,13 @@ Public Class SearchNamespace
         Dim _HitCount As Integer = 0
         ' Static keeps its value across all calls. While True, a Down search from 0 starts at -1
         ' so a match at index 0 is found; afterwards a start of 0 skips it.
-        Static StaticBlock As Boolean = True
+        Static includeIndexZero As Boolean = True
 
-        If StaticBlock AndAlso Search_StartIndex = 0 AndAlso Direction = Direction.Down Then
+        If includeIndexZero AndAlso Search_StartIndex = 0 AndAlso Direction = Direction.Down Then
             Search_StartIndex = -1
-            StaticBlock = False
-        ElseIf Not StaticBlock AndAlso Search_StartIndex = 0 AndAlso Direction = Direction.Down Then
-            StaticBlock = False
+            includeIndexZero = False
+        ElseIf Not includeIndexZero AndAlso Search_StartIndex = 0 AndAlso Direction = Direction.Down Then
+            includeIndexZero = False
             Search_StartIndex = 0
         End If
 
@@ -64,11 +64,11 @@ Public Class SearchNamespace
         Try
             findCases = Regex.Matches(Buffer, SearchText, IgnoreCase Or If(Direction = Direction.Up, RegexOptions.RightToLeft, 0))
         Catch ex As ArgumentException
-            StaticBlock = True : Return 0
+            includeIndexZero = True : Return 0
         End Try
 
         ' No match re-arms the index-0 behaviour.
-        If findCases.Count = 0 Then StaticBlock = True : Return 0
+        If findCases.Count = 0 Then includeIndexZero = True : Return 0
 
         For Each currentMatch As Match In findCases
             _HitCount += 1

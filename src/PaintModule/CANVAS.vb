@@ -170,12 +170,12 @@ Public Class CANVAS : Inherits UserControl
         Dim ystep As Integer
         Dim y As Integer = y0
         If y0 < y1 Then ystep = 1 Else ystep = -1
-        Dim [Lib] As New List(Of Point)
+        Dim points As New List(Of Point)
         For x As Integer = x0 To x1
             If steep Then
-                [Lib].Add(New Point(y, x))
+                points.Add(New Point(y, x))
             Else
-                [Lib].Add(New Point(x, y))
+                points.Add(New Point(x, y))
             End If
             err -= deltaY
             If err < 0 Then
@@ -183,7 +183,7 @@ Public Class CANVAS : Inherits UserControl
                 err += deltaX
             End If
         Next
-        Return [Lib].ToArray
+        Return points.ToArray
     End Function
 
     Private Sub DrawPath()
