@@ -9,7 +9,7 @@ Partial Public Class Player
 
     Public Event MediaEnded(ByVal sender As Object, ByVal e As EventArgs)
 
-    Private hc As WebClient
+    Private downloader As WebClient
 
     Private ReadOnly temp As String = My.Computer.FileSystem.SpecialDirectories.Temp
     Private ReadOnly folder As String = "Quran Alone"
@@ -94,12 +94,12 @@ Partial Public Class Player
             If IO.File.Exists(FullPathToFile()) Then
                 If New IO.FileInfo(FullPathToFile()).Length < 1 Then
                     IO.File.Delete(FullPathToFile())
-                    hc.DownloadDataAsync(New Uri(url), FullPathToFile())
-                    AddHandler hc.DownloadDataCompleted, AddressOf AsyncDownloadEnded
+                    downloader.DownloadDataAsync(New Uri(url), FullPathToFile())
+                    AddHandler downloader.DownloadDataCompleted, AddressOf AsyncDownloadEnded
                 End If
             Else
-                hc.DownloadDataAsync(New Uri(url), FullPathToFile())
-                AddHandler hc.DownloadDataCompleted, AddressOf AsyncDownloadEnded
+                downloader.DownloadDataAsync(New Uri(url), FullPathToFile())
+                AddHandler downloader.DownloadDataCompleted, AddressOf AsyncDownloadEnded
             End If
         Catch ex As Exception
             Return False
@@ -118,7 +118,7 @@ Partial Public Class Player
                 IO.File.WriteAllBytes(CStr(e.UserState), data)
             Catch ex As Exception
                 ' Reading e.Result throws when the download failed or was cancelled.
-                RemoveHandler hc.DownloadDataCompleted, AddressOf AsyncDownloadEnded
+                RemoveHandler downloader.DownloadDataCompleted, AddressOf AsyncDownloadEnded
             End Try
         End If
     End Sub
@@ -305,8 +305,8 @@ Partial Public Class Player
     End Sub
 
     Private Sub DisposeThread()
-        hc.CancelAsync()
-        hc.Dispose()
+        downloader.CancelAsync()
+        downloader.Dispose()
         countDown.Stop()
         ' Clearing the flag lets the next pending thread start without being cancelled at once.
         thr_CancellationPending = False
@@ -319,13 +319,13 @@ Partial Public Class Player
     ''' </summary>
     Private Sub thr_start()
         thr_CancellationPending = False
-        ' hc must exist before the thread starts, because Pending uses it straight away; the
-        ' stopwatch is reset so the 10-second limit counts from now.
+        ' downloader must exist before the thread starts, because Pending uses it straight away;
+        ' the stopwatch is reset so the 10-second limit counts from now.
         thr_Pending = New Thread(AddressOf Pending)
         countDown.Reset()
         countDown.Start()
 
-        hc = New WebClient
+        downloader = New WebClient
         thr_Pending.Start()
     End Sub
 
@@ -366,7 +366,7 @@ Partial Public Class Player
                 Try
                     ' A new download is only requested while the WebClient is idle; the loop polls
                     ' every 100 ms until the file appears or 10 seconds pass.
-                    If Not hc.IsBusy Then
+                    If Not downloader.IsBusy Then
                         CreateFileToTemp(Audio_URL)
                     End If
                 Catch ex As WebException

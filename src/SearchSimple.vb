@@ -66,11 +66,10 @@ Public Class SearchSimple
         ' Fewer than three characters skips the search and leaves only the blank item, which
         ' closes the list.
         If Search_Text.Length >= 3 Then
-            Dim enabledTexts = EnabledTranslations
             Dim foundByText As New Dictionary(Of KoranProcessor.Text.Translations, List(Of String))
             ' Up to 19 hits per translation; the list keeps at most 20 items, the blank plus 19.
             Dim searchLimit = 19
-            For Each translation In enabledTexts
+            For Each translation In EnabledTranslations
                 ' Search in text and create list of matches
                 Dim txt = KoranProcessor.Text.DeleteChars(Kuran.Book(translation), If(toIgnore, ignoreChars, Array.Empty(Of Char)))
                 foundByText.Add(translation, New List(Of String))
@@ -104,7 +103,7 @@ Public Class SearchSimple
             Next
 
             ' Set the matches
-            For Each translation In enabledTexts
+            For Each translation In EnabledTranslations
                 ' Translations fill in enabled order; one AddRange can overshoot the limit, and
                 ' the trimming below cuts it back.
                 If MatchBox.Items.Count >= searchLimit Then
