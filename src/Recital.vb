@@ -138,7 +138,7 @@ Public Class Recital
 
     End Sub
 
-    Private Sub Mod_RTBEdit1_MouseLeave(sender As Object, e As EventArgs) Handles RecitalRTB1.MouseLeave
+    Private Sub RecitalRTB1_MouseLeave(sender As Object, e As EventArgs) Handles RecitalRTB1.MouseLeave
         ' Clears any selection and moves focus off the text box once the pointer leaves it.
         RecitalRTB1.DeselectAll()
         LinkLabel1_Options.Focus()

@@ -136,7 +136,7 @@ Public Class SearchSimple
         End If
     End Sub
 
-    Private Sub Super_ComboBox1_SelectedValueChanged(sender As Object, e As EventArgs) Handles MatchBox.SelectedValueChanged
+    Private Sub MatchBox_SelectedValueChanged(sender As Object, e As EventArgs) Handles MatchBox.SelectedValueChanged
         Try
             ' Items are "[chapter:verse] text"; one without brackets, such as "...", fails to
             ' parse, the exception is swallowed and no event is raised.
